@@ -46,6 +46,19 @@ Public Module Module1
     ''' Guards the AddHandler block in setPipeReference so it runs only once.
     ''' </summary>
     Public pipeCollectionHandlerAdded As Boolean = False
+
+    ''' <summary>
+    ''' Set when the user ticks "don't show again" on the read-only notice.
+    ''' </summary>
+    Public doNotDisplayThisMessage As Boolean
+    ''' <summary>
+    ''' The read-only drawings whose notice was shown this session, by trimmed upper-case name.
+    ''' </summary>
+    Public readonlyDrawing As New Dictionary(Of String, String)
+    ''' <summary>
+    ''' When set, commandEnded reports each command that ends.
+    ''' </summary>
+    Public showcommandEnded As Boolean
     Public _menuARDEdit As String = "CSD Edit Options"
     Public _menuARDDataDisplay As String = "CSD Data Options"
     Public _menuARDCreate As String = "CSD Create"
@@ -688,7 +701,7 @@ Public Module Module1
     ''' with newProjectCreated when a project was created in this call. The overrule, layer and
     ''' workspace setup near the end runs only when no check returned False.
     ''' </summary>
-    Public Function startUpChecks(checkSurf As Boolean, checkALign As Boolean, skipLicensing As Boolean, Optional suppressMessages As Boolean = False, Optional ByRef result As startUpResult = startUpResult.success, Optional ByVal keyPass As String = "|CPR") As Boolean
+    Public Function startUpChecks(Optional checkSurf As Boolean = False, Optional checkALign As Boolean = False, Optional skipLicensing As Boolean = False, Optional suppressMessages As Boolean = False, Optional ByRef result As startUpResult = startUpResult.success, Optional ByVal keyPass As String = "|CPR") As Boolean
 
         ' When gPb.corridorName equals the compared value, the floating form and the project
         ' checks are skipped, and the function returns False after licensing. Otherwise
@@ -1176,6 +1189,10 @@ Public Module Module1
             MsgBox("Autocad error in this drawing. Unable to register _X_X")
         End Try
 
+    End Sub
+
+    Public Sub addAppNames()
+        registerApps()
     End Sub
 
     ''' <summary>

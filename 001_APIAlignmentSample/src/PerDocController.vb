@@ -18,7 +18,9 @@ Imports System.IO
 ''' </summary>
 Class PerDocController
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Int32
+    Private Function GetTickCount() As Int32
+        Return Environment.TickCount
+    End Function
 
     Private _Document As Document
 

@@ -24,7 +24,9 @@ Public Class PerDocManager
     Private Shared _Controllers As Dictionary(Of Bricscad.ApplicationServices.Document, PerDocController)
     Private activatedcalled As Integer
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    Private Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     Public Sub New()
         Initialize()

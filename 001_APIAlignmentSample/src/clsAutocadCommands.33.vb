@@ -13,7 +13,7 @@ Partial Public Class clsAutocadCommands
     <CommandMethod("ARDUV7NPEpaTanks")>
     Public Sub ARDUV7NPEpaTanks()
         Dim s As startUpResult
-        If Not startUpChecks(s:=s, doLicenceCheck:=True) Then Exit Sub
+        If Not startUpChecks(result:=s) Then Exit Sub
         If checkCommand("ARDUV7NPEpaTanks") Then Exit Sub
 
         Try
@@ -36,7 +36,7 @@ Partial Public Class clsAutocadCommands
     <CommandMethod("ARDUV7NPEpaPUMPS")>
     Public Sub ARDUV7NPEpaPUMPS()
         Dim s As startUpResult
-        If Not startUpChecks(s:=s, doLicenceCheck:=True) Then Exit Sub
+        If Not startUpChecks(result:=s) Then Exit Sub
         If checkCommand("ARDUV7NPEpaPUMPS") Then Exit Sub
 
         Try

@@ -25,7 +25,9 @@ Public Class MyPlugin
     ''' <summary>
     ''' This returns milliseconds since system start as a signed Integer.
     ''' </summary>
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    Private Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     Public Sub Initialize() Implements IExtensionApplication.Initialize
 

@@ -1,0 +1,175 @@
+' Stand-in for the CAD program: CadHost.exe <plug-in.dll> <drawing.dwg> [...]
+' Opens the drawings (the last is active), loads the plug-in and initialises it, then runs each input
+' line as a command. Built-in commands: OPEN <path>, QSAVE, SAVE, CLOSE, QUIT.
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Bricscad.ApplicationServices
+Imports CadApp = Bricscad.ApplicationServices.Application
+Imports Teigha.Runtime
+
+Namespace CadHost
+    Public Module Program
+        Private ReadOnly commands As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
+        Private ReadOnly instances As New Dictionary(Of Document, Dictionary(Of Type, Object))
+        Private ReadOnly apps As New List(Of IExtensionApplication)
+
+        Public Function Main(args As String()) As Integer
+            If args.Length < 2 Then
+                Console.Error.WriteLine("usage: CadHost.exe <plug-in.dll> <drawing.dwg> [...]")
+                Return 2
+            End If
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Teigha.DatabaseServices.HostApplicationServices.Current.RegistryProductRootKey & "\Applications").Close()
+            DialogScript.Start()
+            For Each dwg In args.Skip(1)
+                CadApp.DocumentManager.Open(dwg, False)
+            Next
+            Dim plugin = Assembly.LoadFrom(args(0))
+            For Each t In plugin.GetTypes()
+                For Each m In t.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
+                    For Each a As CommandMethodAttribute In m.GetCustomAttributes(GetType(CommandMethodAttribute), False)
+                        commands(a.GlobalName) = m
+                    Next
+                Next
+            Next
+            For Each t In plugin.GetTypes().Where(Function(x) GetType(IExtensionApplication).IsAssignableFrom(x) AndAlso Not x.IsAbstract)
+                Dim app = CType(Activator.CreateInstance(t), IExtensionApplication)
+                apps.Add(app)
+                app.Initialize()
+            Next
+            Do
+                Dim doc = CadApp.DocumentManager.MdiActiveDocument
+                Dim line = If(doc IsNot Nothing AndAlso doc.Pending.Count > 0, doc.Pending.Dequeue(), HostIO.ReadLine())
+                If line Is Nothing Then Exit Do
+                line = line.Trim()
+                If line = "" OrElse line.StartsWith("@") Then Continue Do
+                HostIO.WriteLine("Command: " & line)
+                If Not RunLine(line) Then Exit Do
+            Loop
+            For Each app In apps
+                app.Terminate()
+            Next
+            Return 0
+        End Function
+
+        ''' <summary>Runs one command line; False after QUIT.</summary>
+        Private Function RunLine(line As String) As Boolean
+            Dim name = line.Split(" "c)(0).ToUpperInvariant()
+            Dim argument = line.Substring(name.Length).Trim()
+            Dim doc = CadApp.DocumentManager.MdiActiveDocument
+            If name = "OPEN" Then
+                CadApp.DocumentManager.Open(argument, False)
+                Return True
+            End If
+            If doc Is Nothing Then
+                HostIO.WriteLine("No drawing is open.")
+                Return name <> "QUIT"
+            End If
+            doc.OnCommandWillStart(name)
+            Select Case name
+                Case "QSAVE", "SAVE"
+                    doc.Save()
+                    HostIO.WriteLine("Saved " & doc.Name)
+                Case "CLOSE"
+                    doc.CloseAndDiscard()
+                    Return True
+                Case "QUIT"
+                    For Each d In CadApp.DocumentManager.ToList()
+                        d.CloseAndDiscard()
+                    Next
+                    Return False
+                Case Else
+                    Dim method As MethodInfo = Nothing
+                    If Not commands.TryGetValue(name, method) Then
+                        HostIO.WriteLine("Unknown command """ & name & """.")
+                    Else
+                        Try
+                            method.Invoke(If(method.IsStatic, Nothing, InstanceFor(doc, method.DeclaringType)), New Object() {})
+                        Catch ex As TargetInvocationException
+                            HostIO.WriteLine("** Exception in " & name & ": " & ex.InnerException.ToString())
+                        End Try
+                    End If
+            End Select
+            doc.OnCommandEnded(name)
+            Return True
+        End Function
+
+        ''' <summary>One instance of a command class per drawing, made on its first command.</summary>
+        Private Function InstanceFor(doc As Document, t As Type) As Object
+            If Not instances.ContainsKey(doc) Then instances(doc) = New Dictionary(Of Type, Object)
+            If Not instances(doc).ContainsKey(t) Then instances(doc)(t) = Activator.CreateInstance(t)
+            Return instances(doc)(t)
+        End Function
+    End Module
+
+    ''' <summary>Answers the dialogs that the plug-in shows, from input lines: "@name" clicks the button,
+    ''' ticks the box or picks the option whose name or caption is name; "@name=text" sets a control's
+    ''' text. With no such line left, a message box gets its first button and a form is cancelled.</summary>
+    Public Class DialogScript
+        Private Shared ReadOnly handled As New HashSet(Of Form)
+        Private Shared WithEvents timer As Timer
+
+        Public Shared Sub Start()
+            Try
+                timer = New Timer With {.Interval = 50}
+                timer.Start()
+            Catch ex As System.Exception
+                Console.Error.WriteLine("No display: dialogs cannot be shown (" & ex.Message & ")")
+            End Try
+        End Sub
+
+        Private Shared Sub timer_Tick(sender As Object, e As EventArgs) Handles timer.Tick
+            For Each form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                If form.Modal AndAlso form.Visible AndAlso handled.Add(form) Then Run(form)
+            Next
+        End Sub
+
+        Private Shared Sub Run(form As Form)
+            Dim text = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If text IsNot Nothing Then HostIO.WriteLine("[message " & form.Text & ": " & CStr(text.GetValue(form)) & "]")
+            Do
+                If form.IsDisposed OrElse Not form.Visible OrElse form.DialogResult <> DialogResult.None Then Exit Sub
+                Dim line = HostIO.PeekLine()
+                If line Is Nothing OrElse Not line.StartsWith("@") Then
+                    Dim first = AllControls(form).OfType(Of Button)().OrderBy(Function(b) b.TabIndex).FirstOrDefault()
+                    If text IsNot Nothing AndAlso first IsNot Nothing Then
+                        HostIO.WriteLine("[answer " & first.Text & "]")
+                        first.PerformClick()
+                    Else
+                        HostIO.WriteLine("[cancel " & form.Name & "]")
+                        form.DialogResult = DialogResult.Cancel
+                    End If
+                    Exit Sub
+                End If
+                HostIO.ReadLine()
+                Act(form, line.Substring(1))
+            Loop
+        End Sub
+
+        Private Shared Function AllControls(parent As Control) As List(Of Control)
+            Dim list As New List(Of Control)
+            For Each c As Control In parent.Controls
+                list.Add(c)
+                list.AddRange(AllControls(c))
+            Next
+            Return list
+        End Function
+
+        Private Shared Sub Act(form As Form, action As String)
+            Dim eq = action.IndexOf("="c)
+            Dim name = If(eq < 0, action, action.Substring(0, eq)).Trim()
+            Dim c = AllControls(form).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
+            If c Is Nothing Then
+                HostIO.WriteLine("[no control " & name & " on " & form.Name & "]")
+            ElseIf eq >= 0 Then
+                c.Text = action.Substring(eq + 1)
+            ElseIf TypeOf c Is CheckBox Then
+                CType(c, CheckBox).Checked = Not CType(c, CheckBox).Checked
+            ElseIf TypeOf c Is RadioButton Then
+                CType(c, RadioButton).Checked = True
+            ElseIf TypeOf c Is Button Then
+                CType(c, Button).PerformClick()
+            End If
+        End Sub
+    End Class
+End Namespace

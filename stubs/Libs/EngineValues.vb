@@ -1,0 +1,52 @@
+' Stand-in for the road and drainage engines: the members whose value a caller reads, and the line
+' that every engine member writes to the command line.
+Imports System.Globalization
+Imports Bricscad.ApplicationServices
+
+Namespace VbMgdAcad2
+    Public Module Engine
+        Public Function Show(value As Object) As String
+            If value Is Nothing Then Return "Nothing"
+            If TypeOf value Is String Then Return """" & CStr(value) & """"
+            If TypeOf value Is IFormattable Then Return CType(value, IFormattable).ToString(Nothing, CultureInfo.InvariantCulture)
+            Return value.GetType().Name
+        End Function
+        Public Sub Say(engineName As String, member As String, args As Object())
+            HostIO.WriteLine(engineName & "." & member & "(" & String.Join(", ", args.Select(Function(a) Show(a))) & ")")
+        End Sub
+    End Module
+
+    Partial Public Class arduCommands
+        ''' <summary>The engine's default road group.</summary>
+        Public Sub returnroadnamegroup(ByRef groupName As String)
+            Say("roads", "returnroadnamegroup", {})
+            groupName = "Standard"
+        End Sub
+        Public Function isNewDataPath() As Boolean
+            Say("roads", "isNewDataPath", {})
+            Return False
+        End Function
+        Public Function countpoints(roadNum As Integer) As Integer
+            Say("roads", "countpoints", {roadNum})
+            Return 0
+        End Function
+        Public Function getalignformID() As Integer
+            Say("roads", "getalignformID", {})
+            Return 0
+        End Function
+        Public Function findRoadName(roadNum As Integer) As String
+            Say("roads", "findRoadName", {roadNum})
+            Return ""
+        End Function
+        ''' <summary>The engine holds no roads: no name is found.</summary>
+        Public Function drainFindRoad(roadName As String) As Integer
+            Say("roads", "drainFindRoad", {roadName})
+            Return -1
+        End Function
+    End Class
+End Namespace
+
+Namespace ardDrainage
+    Partial Public Class arduDrainageCommands
+    End Class
+End Namespace
