@@ -433,11 +433,10 @@ Public Class PerDocManager
 
         Dim keyNames As String() = keyApplications.GetSubKeyNames()
 
-        ' String.Equals compares ordinally, so it is not affected by Option Compare Text. A name
-        ' that differs only in case counts as a different entry.
+        ' Registry key names ignore case, so a name that differs only in case is the same entry.
         For Each keyName As String In keyNames
             'check if the application is already registered
-            If keyName.Equals(AppName) Then
+            If keyName.Equals(AppName, StringComparison.OrdinalIgnoreCase) Then
                 keyApplications.Close()
                 ' An existing entry is left unchanged, including its LOADER path.
                 Exit Sub
@@ -464,11 +463,11 @@ Public Class PerDocManager
 
         Dim keyNames As String() = keyApplications.GetSubKeyNames()
 
-        ' Every subkey whose name exactly matches the assembly name is deleted with its whole
-        ' tree.
+        ' Every subkey whose name matches the assembly name, ignoring case, is deleted with its
+        ' whole tree.
         For Each keyName As String In keyNames
             'check if the application is registered
-            If keyName.Equals(AppName) Then
+            If keyName.Equals(AppName, StringComparison.OrdinalIgnoreCase) Then
                 keyApplications.DeleteSubKeyTree(AppName)
             End If
         Next

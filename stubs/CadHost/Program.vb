@@ -49,6 +49,7 @@ Namespace CadHost
             For Each app In apps
                 app.Terminate()
             Next
+            HostIO.WriteLine("Plug-in unloaded.")
             Return 0
         End Function
 

@@ -8,10 +8,12 @@ Namespace VbMgdAcad2
         Public Function Show(value As Object) As String
             If value Is Nothing Then Return "Nothing"
             If TypeOf value Is String Then Return """" & CStr(value) & """"
+            If TypeOf value Is Boolean Then Return CStr(value)
             If TypeOf value Is IFormattable Then Return CType(value, IFormattable).ToString(Nothing, CultureInfo.InvariantCulture)
             Return value.GetType().Name
         End Function
         Public Sub Say(engineName As String, member As String, args As Object())
+            If args Is Nothing Then args = {Nothing} ' a lone Nothing argument arrives as no array
             HostIO.WriteLine(engineName & "." & member & "(" & String.Join(", ", args.Select(Function(a) Show(a))) & ")")
         End Sub
     End Module

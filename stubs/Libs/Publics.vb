@@ -27,7 +27,7 @@ Namespace ardLibraries
             If logIsOn Then File.AppendAllText(logfileName, source & ": " & message & Environment.NewLine)
         End Sub
         Public Sub logStartUpStuff(message As String)
-            HostIO.WriteLine("[start-up] " & message)
+            Debug.WriteLine("[start-up] " & message)
         End Sub
         Public Sub updateTiming(label As String, timing As List(Of String))
             timing?.Add(label & " " & (Environment.TickCount - zdat.baseTime))
@@ -170,7 +170,7 @@ Namespace ardLibraries
 
     Public Module modStandardRoutines
         Public Sub debugPrintException(ex As Exception)
-            Debug.WriteLine(ex.ToString())
+            Console.Error.WriteLine("DBG " & ex.ToString())
         End Sub
         ''' <summary>True when the command is blocked here; none is.</summary>
         Public Function checkCommand(commandName As String) As Boolean
