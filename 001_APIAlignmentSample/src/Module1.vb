@@ -59,6 +59,10 @@ Public Module Module1
     ''' When set, commandEnded reports each command that ends.
     ''' </summary>
     Public showcommandEnded As Boolean
+    ''' <summary>
+    ''' The title of the program's message boxes.
+    ''' </summary>
+    Public Const strAppName As String = "Civil Site Design"
     Public _menuARDEdit As String = "CSD Edit Options"
     Public _menuARDDataDisplay As String = "CSD Data Options"
     Public _menuARDCreate As String = "CSD Create"
@@ -78,6 +82,7 @@ Public Module Module1
         unknownIssue = 8
         userDoesNoWantToLoadSoftware = 9
         newProjectCreated = 10
+        empty = 11
     End Enum
 
     Public Sub pipeMessage()

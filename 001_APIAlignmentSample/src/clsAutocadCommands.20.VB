@@ -446,7 +446,7 @@ Partial Public Class clsAutocadCommands
                     Dim ss1 = s
                     For lll = 1 To Len(ss1)
                         If Mid(ss1, lll, 1) = "I" Then
-                            myDefaults.mUnits = "Imperial"
+                            zdat.myDefaults.mUnits = "Imperial"
                             Exit Sub
                         End If
                     Next lll

@@ -343,7 +343,7 @@ Namespace Teigha.DatabaseServices
         End Function
     End Class
 
-    Public Class Database
+    Partial Public Class Database
         Implements IDisposable
         Private handleSeed As Long = &H100
         Public ReadOnly Property TransactionManager As TransactionManager
@@ -367,6 +367,7 @@ Namespace Teigha.DatabaseServices
             regApps.Attach(Me)
             _RegAppTableId = regApps.ObjectId
             regApps.Add(New RegAppTableRecord With {.Name = "ACAD"})
+            MakeTables()
         End Sub
 
         Friend Function NextHandle() As Long

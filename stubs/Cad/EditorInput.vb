@@ -61,6 +61,10 @@ Namespace Bricscad.EditorInput
             Return e.ToolTipText.ToString()
         End Function
 
+        Public Sub Regen()
+            HostIO.WriteLine("Regenerating model.")
+        End Sub
+
         Public Function GetString(prompt As String) As PromptResult
             HostIO.WriteLine(prompt)
             Dim line = HostIO.ReadLine()

@@ -10,6 +10,15 @@ Namespace Teigha.Geometry
             Me.Z = z
         End Sub
     End Structure
+
+    Public Structure Point2d
+        Public ReadOnly Property X As Double
+        Public ReadOnly Property Y As Double
+        Public Sub New(x As Double, y As Double)
+            Me.X = x
+            Me.Y = y
+        End Sub
+    End Structure
 End Namespace
 
 Namespace Teigha.GraphicsInterface

@@ -12,6 +12,12 @@ Namespace BricscadApp
                 Return doc.Name
             End Get
         End Property
+        Public Function GetVariable(name As String) As Object
+            Return Application.GetSystemVariable(name)
+        End Function
+        Public Sub SetVariable(name As String, value As Object)
+            Application.SetSystemVariable(name, value)
+        End Sub
         Public Sub Save()
             doc.Save()
         End Sub

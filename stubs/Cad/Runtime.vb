@@ -32,6 +32,7 @@ Namespace Teigha.Runtime
         Transparent = 1
         UsePickSet = 2
         Redraw = 4
+        DocExclusiveLock = &H4000
         Session = &H200000
     End Enum
 

@@ -60,6 +60,9 @@ Namespace RoadsDrainsCommunicator
         Public Event drawHouseConnectionse(settings As clsPlotSettings99)
 
         ''' <summary>Tells the listeners that the pipe collection was handed round.</summary>
+        Public Sub listPipes()
+            VbMgdAcad2.Engine.Say("pipes", "listPipes", {})
+        End Sub
         Public Sub forceEvent()
             RaiseEvent pipesChanged()
         End Sub

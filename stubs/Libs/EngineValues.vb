@@ -48,6 +48,35 @@ Namespace VbMgdAcad2
     End Class
 End Namespace
 
+Namespace VbMgdAcad2
+    ''' <summary>The quad-menu actions that the road engine runs.</summary>
+    Public Enum AJEBQuadCommand
+        AJEBQC_DDF
+        AJEBQC_EDITCROSSSECTIONDATA
+        AJEBQC_EDITKERBRETURN
+        AJEBQC_EDITSURFACE
+        AJEBQC_ENQUIRELEVEL
+        AJEBQC_INSERTSECURVES
+        AJEBQC_OPENMODELBUILDER
+        AJEBQC_OPENVGE
+        AJEBQC_REBUILDMODEL
+        AJEBQC_REBUILDSURFACE
+        AJEBQC_RESAMPLESTRING
+        AJEBQC_SECTIONDESIGNDATA
+        AJEBQC_TOGGLECONTOURS
+        AJEBQC_TOGGLETRIANGLES
+        AJEBQC_UPDATEPST
+        AJEBQC_VIEWCS
+        AJEBQC_WATERDROP
+        DeleteAlignment
+        editKnuckle
+        editRoundabout
+        plotCrossSection
+        plotLongSection
+        VolumeReport
+    End Enum
+End Namespace
+
 Namespace ardDrainage
     Partial Public Class arduDrainageCommands
     End Class

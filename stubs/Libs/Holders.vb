@@ -142,8 +142,23 @@ Namespace ardLibraries
     ''' <summary>The project's surfaces: the folders under the data folder's dtm folder.</summary>
     Public Class clsMySurfaces
         Public Function count() As Integer
+            Return Names().Count
+        End Function
+        Public Function surfaceNames() As List(Of String)
+            Return Names()
+        End Function
+        Private Function Names() As List(Of String)
             Dim dtm = Path.Combine(New clsDirectories().datafolder, "dtm")
-            Return If(Directory.Exists(dtm), Directory.GetDirectories(dtm).Count(Function(d) Not Path.GetFileName(d).Contains(".")), 0)
+            If Not Directory.Exists(dtm) Then Return New List(Of String)
+            Return Directory.GetDirectories(dtm).Where(Function(d) Not Path.GetFileName(d).Contains(".")).OrderBy(Function(d) Directory.GetLastWriteTime(d)).Select(Function(d) Path.GetFileName(d)).ToList()
+        End Function
+        ''' <summary>The surface's number from 1, or 0 when there is no such surface.</summary>
+        Public Function findSurface(name As String) As Integer
+            Return Names().FindIndex(Function(n) String.Equals(n, Trim(name), StringComparison.OrdinalIgnoreCase)) + 1
+        End Function
+        ''' <summary>The surface made last, or "" when there is none.</summary>
+        Public Function returnlastSurface() As String
+            Return If(Names().LastOrDefault(), "")
         End Function
         Public Sub drawOverRules()
         End Sub
@@ -249,6 +264,22 @@ Namespace VbMgdAcad2
 
     Public Module BELVETECUtilities
         Public currentDataPath As String = ""
+        Public Sub computeDesignModels()
+            Engine.Say("roads", "computeDesignModels", {})
+        End Sub
+        ''' <summary>The engine's design models: none are held here.</summary>
+        Public Sub returnModelList(models As List(Of String), includeHidden As Boolean)
+        End Sub
+        ''' <summary>The engine's road strings: none are held here.</summary>
+        Public Sub returnStringList(strings As List(Of String), includeHidden As Boolean)
+        End Sub
+        Public Function GetStringsIncludedInModel(model As String) As List(Of String)
+            Return New List(Of String)
+        End Function
+        ''' <summary>The project's surfaces.</summary>
+        Public Sub returnSurfaceList(surfaces As List(Of String), includeHidden As Boolean)
+            surfaces.AddRange(New ardLibraries.clsMySurfaces().surfaceNames())
+        End Sub
         Public Sub initCSD()
             Engine.Say("roads", "initCSD", {})
         End Sub
@@ -280,5 +311,18 @@ Namespace VbMgdAcad2
     End Class
     Public Class BELVETECCogoPointManager
         Public Shared currentDataFolder As String = ""
+    End Class
+End Namespace
+
+Namespace ardLibraries
+    ''' <summary>Where a viewport sits on the sheet and what part of the model it shows.</summary>
+    Public Class clsARDViewport
+        Public cenxOnPaper As Double
+        Public cenyOnPaper As Double
+        Public WidthDrawingUnits As Double
+        Public HeightDrawingUnits As Double
+        Public drawingXModelMiddle As Double
+        Public drawingYModelMiddle As Double
+        Public TwistAngle As Double
     End Class
 End Namespace

@@ -10,6 +10,15 @@ Namespace ardLibraries
             Return If(File.Exists(fileName), File.ReadAllLines(fileName).ToList(), New List(Of String))
         End Function
 
+        ''' <summary>The licence model named in the file ("Reprise" or "Infra").</summary>
+        Public ReadOnly Property licenseModel As String
+            Get
+                Dim value = ""
+                findItem("licenseModel", value)
+                Return value
+            End Get
+        End Property
+
         ''' <summary>True and the value when the item is in the file.</summary>
         Public Function findItem(item As String, ByRef value As String) As Boolean
             For Each line In Items()

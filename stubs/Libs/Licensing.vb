@@ -23,6 +23,12 @@ Namespace CSALicensing.Models
             HostIO.WriteLine("No valid licence was found for " & Product.ToString() & " (" & keyPass & ").")
             Return False
         End Function
+        Public Sub ShowLicenseManager(modal As Boolean)
+            HostIO.WriteLine("Licence manager: no licence is installed for " & Product.ToString() & ".")
+        End Sub
+        Public Sub ReturnAllLicenses(reason As String)
+            HostIO.WriteLine("No licences to return (" & reason & ").")
+        End Sub
         Public Sub ApplicationClosing(reason As String)
         End Sub
         Public Shared Sub PassExternalLogMessage(message As String, ex As Exception)

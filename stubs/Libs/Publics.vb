@@ -22,6 +22,9 @@ Namespace ardLibraries
         Public belvetecTransLoaded As Boolean
         Public fixforlong As Boolean
         Public zqk11saveDrawing As clsSaveProcedure
+        Public drawingLog As List(Of String)
+        Public createLogForDrawing As Boolean
+        Public showUpdateButtonForOnOffOnForm As Boolean
 
         Public Sub logmessage(source As String, message As String)
             If logIsOn Then File.AppendAllText(logfileName, source & ": " & message & Environment.NewLine)
@@ -39,8 +42,6 @@ Namespace ardLibraries
             Return False
         End Function
         Public Sub lookUpEntityType(entityType As String, xdata As String, found As Boolean)
-        End Sub
-        Public Sub SetUpdateFlag()
         End Sub
         Public Sub startUpOverRuleDrawing()
         End Sub
@@ -139,6 +140,13 @@ Namespace ardLibraries
         End Sub
         Public Shared Function acadDWG() As BricscadApp.AcadDocument
             Return New BricscadApp.AcadDocument(Doc)
+        End Function
+        Public Shared Sub SetUpdateFlag()
+        End Sub
+        ''' <summary>The viewports drawn in the layout's block.</summary>
+        Public Shared Function getViewports(db As Database, layoutBlockId As ObjectId, tr As Transaction) As ObjectIdCollection
+            Dim space = CType(tr.GetObject(layoutBlockId, OpenMode.ForRead), BlockTableRecord)
+            Return New ObjectIdCollection(space.Cast(Of ObjectId)().Where(Function(id) TypeOf id.GetObject(OpenMode.ForRead) Is Viewport))
         End Function
         Public Shared Sub createARDDrawBlock()
         End Sub

@@ -596,7 +596,7 @@ Public Class MyPlugin
     ''' <summary>
     ''' This always returns the default text and ignores the number.
     ''' </summary>
-    Private Function GETTEXT(ByRef number As Integer, ByRef defText As String) As String
+    Public Shared Function GETTEXT(ByRef number As Integer, ByRef defText As String) As String
         Return defText
 
     End Function
