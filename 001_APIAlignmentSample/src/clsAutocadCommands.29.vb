@@ -415,9 +415,8 @@ Partial Public Class clsAutocadCommands
               vbLf & "Copied " & blockIds.Count.ToString() &
               " block definitions from " & sourceFile & " to the current drawing."
             )
-        Catch ex As Teigha.Runtime.Exception
-            ' Only Teigha exceptions are reported here. Any other exception leaves the command
-            ' without this message.
+        Catch ex As System.Exception
+            ' A failure to read the source drawing or to copy is reported here.
             edtr.WriteMessage(vbLf & "Error during copy: " & ex.Message)
         End Try
         ' Placed after the Try so the side database is released after a Teigha error as well.

@@ -92,6 +92,10 @@ Namespace Teigha.DatabaseServices
         Public ReadOnly Property IsErased As Boolean
         Public Property XData As ResultBuffer
 
+        Friend Sub Detach()
+            _Database = Nothing
+            _handle = 0
+        End Sub
         Friend Sub Attach(db As Database)
             _Database = db
             _handle = db.NextHandle()
@@ -117,7 +121,7 @@ Namespace Teigha.DatabaseServices
         End Sub
     End Class
 
-    Public Class Entity
+    Partial Public Class Entity
         Inherits DBObject
         Public Property Layer As String = "0"
         Public Property ColorIndex As Integer = 256
@@ -330,10 +334,23 @@ Namespace Teigha.DatabaseServices
         Public Function StartTransaction() As Transaction
             Return New Transaction(db)
         End Function
+        Public Function GetObject(id As ObjectId, mode As OpenMode, openErased As Boolean) As DBObject
+            Return New Transaction(db).GetObject(id, mode, openErased)
+        End Function
     End Class
 
     Public Class HostApplicationServices
         Public Shared ReadOnly Property Current As New HostApplicationServices
+        Private Shared working As Database
+        ''' <summary>The drawing that new layouts go to: the active one unless set.</summary>
+        Public Shared Property WorkingDatabase As Database
+            Get
+                Return If(working, Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database)
+            End Get
+            Set(value As Database)
+                working = value
+            End Set
+        End Property
         Public ReadOnly Property RegistryProductRootKey As String = "Software\CadHost\Product"
         ''' <summary>Finds a drawing's own file: a database's file name is its full path.</summary>
         Public Function FindFile(fileName As String, db As Database, hint As FindFileHint) As String
@@ -358,6 +375,9 @@ Namespace Teigha.DatabaseServices
         Public Event ObjectReappended As ObjectEventHandler
         Public Event ObjectUnappended As ObjectEventHandler
 
+        Public Sub New(buildDefaultDrawing As Boolean, noDocument As Boolean)
+            Me.New()
+        End Sub
         Public Sub New()
             _TransactionManager = New TransactionManager(Me)
             Dim nod As New DBDictionary
@@ -387,12 +407,22 @@ Namespace Teigha.DatabaseServices
 
         ' File format, one item a line: "R<tab>name" a RegApp; "X<tab>path" an Xrecord at a
         ' dictionary path (keys joined by "/") followed by its values, each "V<tab>code<tab>kind<tab>data".
+        Public Sub SaveAs(fileName As String, version As DwgVersion)
+            SaveAs(fileName)
+        End Sub
+        Public Sub ReadDwgFile(fileName As String, share As FileShare, allowConversion As Boolean, password As String)
+            ReadDwgFile(fileName)
+        End Sub
+        Public Sub ReadDwgFile(fileName As String, mode As FileOpenMode, allowConversion As Boolean, password As String)
+            ReadDwgFile(fileName)
+        End Sub
         Public Sub SaveAs(fileName As String)
             Dim sb As New StringBuilder("CADSTUB-DWG 1" & vbLf)
             For Each r In CType(RegAppTableId.Target, RegAppTable).Records.Where(Function(x) Not x.IsErased)
                 sb.Append("R" & vbTab & r.Name & vbLf)
             Next
             WriteDictionary(sb, CType(NamedObjectsDictionaryId.Target, DBDictionary), "")
+            WriteBlocks(sb)
             File.WriteAllText(fileName, sb.ToString())
             Filename = Path.GetFullPath(fileName)
         End Sub
@@ -450,6 +480,8 @@ Namespace Teigha.DatabaseServices
                         Container(String.Join("/", keys.Take(keys.Length - 1)), False).SetAt(keys.Last(), current)
                     Case "V"
                         current.Data.Add(New TypedValue(CInt(parts(1)), DecodeValue(parts(2), parts(3))))
+                    Case "B", "L", "E"
+                        ReadBlockLine(parts)
                 End Select
             Next
             Filename = Path.GetFullPath(fileName)

@@ -1,6 +1,7 @@
 ' Stand-in for the CAD program's command-line API (Bricscad.EditorInput): messages go to the host's
 ' output, prompts read the next line of its input.
 Imports Bricscad.ApplicationServices
+Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 
 Namespace Bricscad.EditorInput
@@ -17,6 +18,31 @@ Namespace Bricscad.EditorInput
         Public Sub New(status As PromptStatus, text As String)
             Me.Status = status
             StringResult = text
+        End Sub
+    End Class
+
+    Public Class PromptEntityOptions
+        Public ReadOnly Property Message As String
+        Public Property AllowNone As Boolean
+        Public ReadOnly Property AllowedClasses As New List(Of Type)
+        Public Property RejectMessage As String = ""
+        Public Sub New(message As String)
+            Me.Message = message
+        End Sub
+        Public Sub SetRejectMessage(message As String)
+            RejectMessage = message
+        End Sub
+        Public Sub AddAllowedClass(type As Type, exactMatch As Boolean)
+            AllowedClasses.Add(type)
+        End Sub
+    End Class
+
+    Public Class PromptEntityResult
+        Inherits PromptResult
+        Public ReadOnly Property ObjectId As ObjectId
+        Public Sub New(status As PromptStatus, id As ObjectId)
+            MyBase.New(status, "")
+            ObjectId = id
         End Sub
     End Class
 
@@ -46,6 +72,7 @@ Namespace Bricscad.EditorInput
         Public Event PointMonitor As PointMonitorEventHandler
         Friend Sub New(doc As Document)
             Document = doc
+            doc.Database.AddObject(activeView)
         End Sub
 
         Public Sub WriteMessage(message As String, ParamArray parameters As Object())
@@ -59,6 +86,35 @@ Namespace Bricscad.EditorInput
             e.Context.RawPoint = New Point3d(x, y, 0)
             RaiseEvent PointMonitor(Me, e)
             Return e.ToolTipText.ToString()
+        End Function
+
+        Public ReadOnly Property ActiveViewportId As ObjectId
+            Get
+                Return activeView.ObjectId
+            End Get
+        End Property
+        Private ReadOnly activeView As New ViewportTableRecord With {.Name = "*Active"}
+        Public Sub UpdateTiledViewportsFromDatabase()
+        End Sub
+        Public Sub SwitchToPaperSpace()
+            Application.SetSystemVariable("TILEMODE", 0)
+        End Sub
+        Public Sub SwitchToModelSpace()
+            Application.SetSystemVariable("TILEMODE", 1)
+        End Sub
+
+        ''' <summary>Picks an entity: the answer is its handle (hex), blank to pick nothing.</summary>
+        Public Function GetEntity(options As PromptEntityOptions) As PromptEntityResult
+            HostIO.WriteLine(options.Message.Trim())
+            Dim line = HostIO.ReadLine()
+            Dim handle As Long
+            If String.IsNullOrWhiteSpace(line) OrElse Not Long.TryParse(line.Trim(), Globalization.NumberStyles.HexNumber, Nothing, handle) Then Return New PromptEntityResult(PromptStatus.Cancel, ObjectId.Null)
+            Dim found = Document.Database.FindEntity(handle)
+            If found Is Nothing OrElse (options.AllowedClasses.Count > 0 AndAlso Not options.AllowedClasses.Any(Function(t) t.IsInstanceOfType(found))) Then
+                HostIO.WriteLine(If(found Is Nothing, "No entity has handle " & line.Trim() & ".", options.RejectMessage.Trim()))
+                Return New PromptEntityResult(PromptStatus.Error, ObjectId.Null)
+            End If
+            Return New PromptEntityResult(PromptStatus.OK, found.ObjectId)
         End Function
 
         Public Sub Regen()

@@ -144,6 +144,15 @@ Namespace ardLibraries
         Public Function count() As Integer
             Return Names().Count
         End Function
+        Private list As New List(Of String)
+        ''' <summary>Reads the surface names from the data folder.</summary>
+        Public Sub makeSUrfaceList()
+            list = Names()
+        End Sub
+        ''' <summary>The names read by makeSUrfaceList, comma separated.</summary>
+        Public Function returnSurfaceList() As String
+            Return String.Join(",", list)
+        End Function
         Public Function surfaceNames() As List(Of String)
             Return Names()
         End Function
@@ -222,7 +231,7 @@ Namespace ardLibraries
         End Function
     End Class
 
-    Public Class clsAutocadEntities
+    Partial Public Class clsAutocadEntities
         Public Sub scanDrawing()
         End Sub
     End Class
@@ -324,5 +333,8 @@ Namespace ardLibraries
         Public drawingXModelMiddle As Double
         Public drawingYModelMiddle As Double
         Public TwistAngle As Double
+        Public scaleP As Double
+        Public USERmultiOffsetCornerx As Double
+        Public USERmultiOffsetCornerY As Double
     End Class
 End Namespace

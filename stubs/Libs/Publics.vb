@@ -66,6 +66,7 @@ Namespace ardLibraries
         Public updateShare As clsAddDataFolder1
         Public ardDictionary As New clsARDDictionary
         Public templateIDS As New clsTemplateIDs
+        Public myU As New clsUnits
         Public AlignmentAnnotationEditCollection As New clsAlignmentAnnotationEditCollection
         Public randomtextmoves As New List(Of clsRandomMoveEntity)
         Public timingOutput As New List(Of String)
