@@ -7,14 +7,26 @@ Imports Teigha.DatabaseServices
 Namespace Bricscad.ApplicationServices
     ''' <summary>The host's command line: what is typed comes from In, what is shown goes to Out.</summary>
     Public Class HostIO
-        Public Shared [In] As TextReader = Console.In
+        Private Shared reader As TextReader = Console.In
         Public Shared Out As TextWriter = Console.Out
         Private Shared pending As String
         Private Shared ended As Boolean
 
+        ''' <summary>Where typed lines come from; setting it starts afresh.</summary>
+        Public Shared Property [In] As TextReader
+            Get
+                Return reader
+            End Get
+            Set(value As TextReader)
+                reader = value
+                pending = Nothing
+                ended = False
+            End Set
+        End Property
+
         Public Shared Function PeekLine() As String
             If pending Is Nothing AndAlso Not ended Then
-                pending = [In].ReadLine()
+                pending = reader.ReadLine()
                 If pending Is Nothing Then ended = True
             End If
             Return pending

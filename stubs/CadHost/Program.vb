@@ -105,10 +105,13 @@ Namespace CadHost
 
     ''' <summary>Answers the dialogs that the plug-in shows, from input lines: "@name" clicks the button,
     ''' ticks the box or picks the option whose name or caption is name; "@name=text" sets a control's
-    ''' text. With no such line left, a message box gets its first button and a form is cancelled.</summary>
+    ''' text. With no such line left, a message box gets its Cancel button (else its first) and a form
+    ''' is cancelled. One line is acted on at a time, on the topmost dialog, so that a dialog opened by
+    ''' a click is answered in turn.</summary>
     Public Class DialogScript
-        Private Shared ReadOnly handled As New HashSet(Of Form)
+        Private Shared ReadOnly shown As New List(Of Form)
         Private Shared WithEvents timer As Timer
+        Private Shared posted As Boolean
 
         Public Shared Sub Start()
             Try
@@ -120,31 +123,41 @@ Namespace CadHost
         End Sub
 
         Private Shared Sub timer_Tick(sender As Object, e As EventArgs) Handles timer.Tick
-            For Each form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                If form.Modal AndAlso form.Visible AndAlso handled.Add(form) Then Run(form)
+            If posted Then Exit Sub
+            For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not shown.Contains(x)).ToList()
+                shown.Add(f)
+                AddHandler f.VisibleChanged, Sub() If Not f.Visible Then shown.Remove(f)
+                Dim message = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If message IsNot Nothing Then HostIO.WriteLine("[message " & f.Text & ": " & CStr(message.GetValue(f)) & "]")
             Next
-        End Sub
-
-        Private Shared Sub Run(form As Form)
+            Dim form = shown.LastOrDefault(Function(f) f.Visible AndAlso Not f.IsDisposed)
+            If form Is Nothing Then Exit Sub
             Dim text = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If text IsNot Nothing Then HostIO.WriteLine("[message " & form.Text & ": " & CStr(text.GetValue(form)) & "]")
-            Do
-                If form.IsDisposed OrElse Not form.Visible OrElse form.DialogResult <> DialogResult.None Then Exit Sub
-                Dim line = HostIO.PeekLine()
-                If line Is Nothing OrElse Not line.StartsWith("@") Then
-                    Dim first = AllControls(form).OfType(Of Button)().OrderBy(Function(b) b.TabIndex).FirstOrDefault()
-                    If text IsNot Nothing AndAlso first IsNot Nothing Then
-                        HostIO.WriteLine("[answer " & first.Text & "]")
-                        first.PerformClick()
-                    Else
-                        HostIO.WriteLine("[cancel " & form.Name & "]")
-                        form.DialogResult = DialogResult.Cancel
-                    End If
-                    Exit Sub
-                End If
+            Dim line = HostIO.PeekLine()
+            Dim answer As Action
+            If line IsNot Nothing AndAlso line.StartsWith("@") Then
                 HostIO.ReadLine()
-                Act(form, line.Substring(1))
-            Loop
+                answer = Sub() Act(form, line.Substring(1))
+            Else
+                Dim buttons = AllControls(form).OfType(Of Button)().OrderBy(Function(b) b.TabIndex).ToList()
+                Dim first = If(buttons.FirstOrDefault(Function(b) b.DialogResult = DialogResult.Cancel), buttons.FirstOrDefault())
+                If text IsNot Nothing AndAlso first IsNot Nothing Then
+                    answer = Sub()
+                                 HostIO.WriteLine("[answer " & first.Text & "]")
+                                 first.PerformClick()
+                             End Sub
+                Else
+                    answer = Sub()
+                                 HostIO.WriteLine("[cancel " & form.Name & "]")
+                                 form.DialogResult = DialogResult.Cancel
+                             End Sub
+                End If
+            End If
+            posted = True
+            form.BeginInvoke(New Action(Sub()
+                                            posted = False
+                                            answer()
+                                        End Sub))
         End Sub
 
         Private Shared Function AllControls(parent As Control) As List(Of Control)

@@ -40,6 +40,11 @@ Namespace VbMgdAcad2
             Say("roads", "findRoadName", {roadNum})
             Return ""
         End Function
+        ''' <summary>The engine holds no alignments: none matches its road's coordinates.</summary>
+        Public Function coordinatesMatchAlignment(roadName As String) As Boolean
+            Say("roads", "coordinatesMatchAlignment", {roadName})
+            Return False
+        End Function
         ''' <summary>The engine holds no roads: no name is found.</summary>
         Public Function drainFindRoad(roadName As String) As Integer
             Say("roads", "drainFindRoad", {roadName})

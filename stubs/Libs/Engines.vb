@@ -1959,9 +1959,6 @@ Namespace VbMgdAcad2
         Public Sub computeRoadPipesAUTO(ParamArray args As Object())
             VbMgdAcad2.Engine.Say("roads", "computeRoadPipesAUTO", args)
         End Sub
-        Public Sub coordinatesMatchAlignment(ParamArray args As Object())
-            VbMgdAcad2.Engine.Say("roads", "coordinatesMatchAlignment", args)
-        End Sub
         Public Sub createVCE(ParamArray args As Object())
             VbMgdAcad2.Engine.Say("roads", "createVCE", args)
         End Sub

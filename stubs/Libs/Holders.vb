@@ -315,6 +315,12 @@ Namespace VbMgdAcad2
         Public clsVisualisationCollection As New List(Of Object)
     End Module
 
+    Public Class AJEBToolspaceManager
+        Public Shared Sub UpdateCSDToolspaces()
+            Engine.Say("roads", "UpdateCSDToolspaces", {})
+        End Sub
+    End Class
+
     Public Class PackModeSetting
         Public Shared PackModeOn As Boolean
     End Class
