@@ -970,7 +970,7 @@ Public Class AJEBCSDDataStorage
             ' proceeds even for an unsaved drawing.
             allowdWriteData = True
             baseFolder = tmpPath
-        Else
+        ElseIf allowdWriteData Then
             baseFolder = zdat.filePaths.baseFolder
         End If
 

@@ -200,6 +200,12 @@ Namespace Bricscad.ApplicationServices
             Return Open(fileName, False)
         End Function
 
+        ''' <summary>Host side: the drawing's window comes to the front (again).</summary>
+        Public Sub Activate(doc As Document)
+            _active = doc
+            RaiseEvent DocumentActivated(Me, New DocumentCollectionEventArgs(doc))
+        End Sub
+
         Friend Sub Close(doc As Document)
             RaiseEvent DocumentToBeDestroyed(Me, New DocumentCollectionEventArgs(doc))
             docs.Remove(doc)

@@ -37,6 +37,7 @@ Namespace CadHost
                 apps.Add(app)
                 app.Initialize()
             Next
+            If CadApp.DocumentManager.MdiActiveDocument IsNot Nothing Then CadApp.DocumentManager.Activate(CadApp.DocumentManager.MdiActiveDocument)
             Do
                 Dim doc = CadApp.DocumentManager.MdiActiveDocument
                 Dim line = If(doc IsNot Nothing AndAlso doc.Pending.Count > 0, doc.Pending.Dequeue(), HostIO.ReadLine())
@@ -44,7 +45,11 @@ Namespace CadHost
                 line = line.Trim()
                 If line = "" OrElse line.StartsWith("@") Then Continue Do
                 HostIO.WriteLine("Command: " & line)
-                If Not RunLine(line) Then Exit Do
+                Try
+                    If Not RunLine(line) Then Exit Do
+                Catch ex As System.Exception
+                    HostIO.WriteLine("** Exception in " & line & ": " & ex.ToString())
+                End Try
             Loop
             For Each app In apps
                 app.Terminate()
@@ -105,7 +110,7 @@ Namespace CadHost
 
     ''' <summary>Answers the dialogs that the plug-in shows, from input lines: "@name" clicks the button,
     ''' ticks the box or picks the option whose name or caption is name; "@name=text" sets a control's
-    ''' text. With no such line left, a message box gets its Cancel button (else its first) and a form
+    ''' text (of a list, it picks that item); a menu item is clicked by its name or caption. With no such line left, a message box gets its Cancel button (else its first) and a form
     ''' is cancelled. One line is acted on at a time, on the topmost dialog, so that a dialog opened by
     ''' a click is answered in turn.</summary>
     Public Class DialogScript
@@ -169,11 +174,23 @@ Namespace CadHost
             Return list
         End Function
 
+        Private Shared Function MenuItems(items As ToolStripItemCollection) As List(Of ToolStripItem)
+            Dim list As New List(Of ToolStripItem)
+            For Each i As ToolStripItem In items
+                list.Add(i)
+                If TypeOf i Is ToolStripMenuItem Then list.AddRange(MenuItems(CType(i, ToolStripMenuItem).DropDownItems))
+            Next
+            Return list
+        End Function
+
         Private Shared Sub Act(form As Form, action As String)
             Dim eq = action.IndexOf("="c)
             Dim name = If(eq < 0, action, action.Substring(0, eq)).Trim()
             Dim c = AllControls(form).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
-            If c Is Nothing Then
+            Dim item = AllControls(form).OfType(Of ToolStrip)().SelectMany(Function(s) MenuItems(s.Items)).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
+            If c Is Nothing AndAlso item IsNot Nothing Then
+                item.PerformClick()
+            ElseIf c Is Nothing Then
                 HostIO.WriteLine("[no control " & name & " on " & form.Name & "]")
             ElseIf eq >= 0 Then
                 c.Text = action.Substring(eq + 1)

@@ -58,7 +58,7 @@ Namespace ardLibraries
         Public filePaths As clsDirectories
         Public advancedsettings As clsAdvancedSettings
         Public mysurface As clsMySurfaces
-        Public myDefaults As clsDefaultValues
+        Public myDefaults As New clsDefaultValues(False)
         Public myLayers As clsACADLayers
         Public myCache As clsAutocadEntities
         Public dictionaryData As clsEntitiesManager
@@ -94,7 +94,9 @@ Namespace ardLibraries
         Public mouseY As Double
         Public _2ndDrawingRoadName As String
 
+        ''' <summary>Drops the project data of the drawing left, for the active one.</summary>
         Public Sub resetforchangeindrawing()
+            drawingName?.drawingHasChanged()
             filePaths = Nothing
             mysurface = Nothing
             myCache = Nothing
@@ -162,13 +164,11 @@ Namespace ardLibraries
         Public Sub New(name As String)
             currentdwg = name
         End Sub
-        ''' <summary>True when the active drawing is not the one last seen; it becomes the one seen.</summary>
+        ''' <summary>True when the active drawing is not the one the project data was set up for.</summary>
         Public Function checkIfDrawingHasChanged() As Boolean
-            Dim active = Application.DocumentManager.MdiActiveDocument.Name
-            If active = currentdwg Then Return False
-            currentdwg = active
-            Return True
+            Return Application.DocumentManager.MdiActiveDocument.Name <> currentdwg
         End Function
+        ''' <summary>The project data is now set up for the active drawing.</summary>
         Public Sub drawingHasChanged()
             currentdwg = Application.DocumentManager.MdiActiveDocument.Name
         End Sub

@@ -1,0 +1,104 @@
+Imports Bricscad.ApplicationServices
+Imports APIAlignmentSample
+
+''' <summary>Project data packed into the drawing: pack, unpack, clear, settings, save/close/open.</summary>
+<Collection("Screens")>
+Public Class DataStorageTests
+    Private ReadOnly host As New Host
+
+    <Fact>
+    Public Sub PackStoresTheDataFolderInChunksAndUnpacksItBack()
+        host.MakeProject("Road.dwg")
+        Dim big = String.Join(vbLf, Enumerable.Range(1, 2000).Select(Function(i) Guid.NewGuid().ToString()))
+        File.WriteAllText(Path.Combine(host.DataFolder("Road.dwg"), "notes.txt"), big)
+        Dim output = Behind(host.PathOf("Road.dwg"), "", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageCSDData())
+        Assert.Contains("Civil Site Design data has been packaged into the DWG file.", output)
+        Assert.True(Record("CSDDataStore").Length > 1)
+        Assert.Contains("AdvRoads-10/notes.txt", PackedFiles())
+        Assert.Contains("AdvRoads-10/CSAProject.txt", PackedFiles())
+        Assert.Equal(True, Record("CSDDataTag")(0))
+        Assert.Equal(True, Record("CSDDataExists")(0))
+        Assert.NotEmpty(CStr(Record("CSDPackTimeStamp")(0)))
+        Assert.False(File.Exists(host.PathOf("CSDDataPackBackup.zip")))
+        Assert.Equal(big, File.ReadAllText(Path.Combine(host.DataFolder("Road.dwg"), "notes.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub UnpackRestoresThePackedStateAndKeepsABackup()
+        PackedProject(host, "Road.dwg")
+        Dim notes = Path.Combine(host.DataFolder("Road.dwg"), "notes.txt")
+        File.WriteAllText(notes, "changed")
+        Dim output = host.Run("@No" & vbLf & "arduv7BELVETECUnPackCSDData" & vbLf & "@Yes", "Road.dwg")
+        Assert.Contains("Are you sure you want to unpack CSD data", output)
+        Assert.Equal("packed", File.ReadAllText(notes))
+        Using zip = IO.Compression.ZipFile.OpenRead(host.PathOf("Road_CSDDataBackup.zip"))
+            Using reader As New StreamReader(zip.Entries.First(Function(e) e.FullName.Replace("\", "/") = "AdvRoads-10/notes.txt").Open())
+                Assert.Equal("changed", reader.ReadToEnd())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClearRemovesTheStoredDataAndFlags()
+        PackedProject(host, "Road.dwg")
+        host.Run("@No" & vbLf & "arduv7BELVETECClearPackageCSDData" & vbLf & "SAVE", "Road.dwg")
+        Dim dwg = File.ReadAllText(host.PathOf("Road.dwg"))
+        Assert.DoesNotContain("X" & vbTab & "CSDDataStore", dwg)
+        Assert.Contains("X" & vbTab & "CSDDataTag" & vbLf & "V" & vbTab & "290" & vbTab & "B" & vbTab & "0", dwg)
+        Assert.Contains("X" & vbTab & "CSDDataExists" & vbLf & "V" & vbTab & "290" & vbTab & "B" & vbTab & "0", dwg)
+        Assert.DoesNotContain("has been found", host.Run("", "Road.dwg"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndCloseOfAPackedDrawingPackAndMarkTheSession()
+        PackedProject(host, "Road.dwg")
+        Dim before = File.ReadAllText(host.PathOf("Road.dwg"))
+        Threading.Thread.Sleep(1100)
+        Dim output = host.Run("@Yes" & vbLf & "QSAVE" & vbLf & "CLOSE" & vbLf & "@Yes", "Road.dwg")
+        Assert.Contains("Would you like to pack the Civil Site Design/Stringer data into this drawing file?", output)
+        Assert.NotEqual(Stamp(before), Stamp(File.ReadAllText(host.PathOf("Road.dwg"))))
+        Assert.False(File.Exists(host.PathOf("Road.$op")))
+        host.Run("@Yes" & vbLf & "QUIT" & vbLf & "@No" & vbLf & "@No", "Road.dwg")
+        File.WriteAllText(host.PathOf("Road.$op"), "left by a run that did not close")
+        Assert.Contains("may not have closed correctly", host.Run("@No", "Road.dwg"))
+    End Sub
+
+    <Fact>
+    Public Sub NewProjectInPackModeIsSetUpOnTheNextCommand()
+        Dim output = host.Run("SAVE" & vbLf & "arduv7BELVETEC_Volumes" & vbLf & "@optPackMode" & vbLf & "@OK" & vbLf & "arduv7InitCSD" & vbLf & "SAVE", "Road.dwg")
+        Dim dwg = File.ReadAllText(host.PathOf("Road.dwg"))
+        Assert.Contains("X" & vbTab & "CSDDataTag" & vbLf & "V" & vbTab & "290" & vbTab & "B" & vbTab & "1", dwg)
+        Assert.Contains("X" & vbTab & "CSDDataSettingsTag", dwg)
+        Dim location = Text.Encoding.UTF8.GetString(Convert.FromBase64String(dwg.Split(vbLf).SkipWhile(Function(l) l <> "X" & vbTab & "ARD_DATA/CSDDataLocation").Skip(1).First().Split(vbTab)(3)))
+        Assert.Contains("Road_", location)
+        Assert.True(File.Exists(Path.Combine(location.Replace("\", "/"), "AdvRoads-10", "CSAProject.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsFormStoresSettingsAndTogglesPackMode()
+        host.MakeProject("Road.dwg")
+        Dim drawing = host.PathOf("Road.dwg")
+        Dim output = Behind(drawing, "@txtProjectName=Bypass" & vbLf & "@btnOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.Contains("[dialog AJEBfrmDataStorageSettings", output)
+        Assert.Equal(5, Record("CSDDataSettingsTag").Length)
+        Assert.Contains("Bypass", File.ReadAllText(Path.Combine(zdatFolder(), "CSAProject.txt")))
+
+        output = Behind(drawing, "@btnSetPackMode" & vbLf & "@OK" & vbLf & "@Yes" & vbLf & "@OK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.Contains("CSD Data has been successfully packed into the current drawing.", output)
+        Assert.Equal(True, Record("CSDDataTag")(0))
+        Assert.NotNull(Record("CSDDataStore"))
+        Assert.Contains("arduv7InitCSD ", Application.DocumentManager.MdiActiveDocument.Pending)
+
+        Behind(drawing, "@btnSetDataFolderMode" & vbLf & "@Yes" & vbLf & "@btnOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.Null(Record("CSDDataStore"))
+        Assert.Equal(False, Record("CSDDataExists")(0))
+    End Sub
+
+    Private Shared Function zdatFolder() As String
+        Return ardLibraries.modPublics.zdat.filePaths.datafolder
+    End Function
+
+    Private Shared Function Stamp(dwg As String) As String
+        Return dwg.Split(vbLf).SkipWhile(Function(l) l <> "X" & vbTab & "CSDPackTimeStamp").Skip(1).First()
+    End Function
+End Class
