@@ -92,6 +92,11 @@ Namespace Teigha.DatabaseServices
         Public ReadOnly Property IsErased As Boolean
         Public Property XData As ResultBuffer
 
+        ''' <summary>The handle the object had when its drawing was saved.</summary>
+        Friend Sub KeepHandle(value As Long)
+            _handle = value
+            Database.HandleAtLeast(value)
+        End Sub
         Friend Sub Detach()
             _Database = Nothing
             _handle = 0
@@ -390,6 +395,9 @@ Namespace Teigha.DatabaseServices
             MakeTables()
         End Sub
 
+        Friend Sub HandleAtLeast(value As Long)
+            handleSeed = Math.Max(handleSeed, value)
+        End Sub
         Friend Function NextHandle() As Long
             handleSeed += 1
             Return handleSeed
@@ -480,7 +488,7 @@ Namespace Teigha.DatabaseServices
                         Container(String.Join("/", keys.Take(keys.Length - 1)), False).SetAt(keys.Last(), current)
                     Case "V"
                         current.Data.Add(New TypedValue(CInt(parts(1)), DecodeValue(parts(2), parts(3))))
-                    Case "B", "L", "E"
+                    Case "Y", "B", "L", "E"
                         ReadBlockLine(parts)
                 End Select
             Next

@@ -177,8 +177,8 @@ End Namespace
 
 Namespace Teigha.DatabaseServices
     Partial Public Class Database
-        ' Blocks, layouts and entities in the drawing file: "B<tab>block", "L<tab>layout<tab>block",
-        ' "E<tab>block<tab>type<tab>layer<tab>name=value;...<tab>x,y,z;..." (plain properties and points).
+        ' Layers, blocks, layouts and entities in the drawing file: "Y<tab>layer", "B<tab>block", "L<tab>layout<tab>block",
+        ' "E<tab>block<tab>type<tab>layer<tab>name=value;...<tab>x,y,z;...<tab>handle" (plain properties, points, handle).
         ''' <summary>The entity with this handle in any block, or Nothing.</summary>
         Public Function FindEntity(handle As Long) As Entity
             Return CType(BlockTableId.Target, BlockTable).Records.OfType(Of BlockTableRecord)().SelectMany(Function(b) b.Entities).FirstOrDefault(Function(e) e.Handle.Value = handle AndAlso Not e.IsErased)
@@ -187,6 +187,9 @@ Namespace Teigha.DatabaseServices
         Private Sub WriteBlocks(sb As Text.StringBuilder)
             Dim inv = Globalization.CultureInfo.InvariantCulture
             Dim blocks = CType(BlockTableId.Target, BlockTable).Records.OfType(Of BlockTableRecord)().Where(Function(b) Not b.IsErased).ToList()
+            For Each y In CType(LayerTableId.Target, LayerTable).Records.Where(Function(r) Not r.IsErased)
+                sb.Append("Y" & vbTab & y.Name & vbLf)
+            Next
             For Each b In blocks
                 sb.Append("B" & vbTab & b.Name & vbLf)
             Next
@@ -198,7 +201,7 @@ Namespace Teigha.DatabaseServices
                     Dim props = e.GetType().GetProperties().Where(Function(p) p.CanWrite AndAlso p.CanRead AndAlso p.GetIndexParameters().Length = 0 AndAlso (p.PropertyType.IsPrimitive OrElse p.PropertyType Is GetType(String)) AndAlso p.Name <> "Layer" AndAlso p.Name <> "BlockName")
                     sb.Append("E" & vbTab & b.Name & vbTab & e.GetType().FullName & vbTab & e.Layer & vbTab &
                               String.Join(";", props.Select(Function(p) p.Name & "=" & Convert.ToString(p.GetValue(e), inv))) & vbTab &
-                              String.Join(";", e.Points.Select(Function(p) p.X.ToString("R", inv) & "," & p.Y.ToString("R", inv) & "," & p.Z.ToString("R", inv))) & vbLf)
+                              String.Join(";", e.Points.Select(Function(p) p.X.ToString("R", inv) & "," & p.Y.ToString("R", inv) & "," & p.Z.ToString("R", inv))) & vbTab & e.Handle.ToString() & vbLf)
                 Next
             Next
         End Sub
@@ -207,6 +210,9 @@ Namespace Teigha.DatabaseServices
             Dim inv = Globalization.CultureInfo.InvariantCulture
             Dim table = CType(BlockTableId.Target, BlockTable)
             Select Case parts(0)
+                Case "Y"
+                    Dim layers = CType(LayerTableId.Target, LayerTable)
+                    If Not layers.Has(parts(1)) Then layers.Add(New LayerTableRecord With {.Name = parts(1)})
                 Case "B"
                     If Not table.Has(parts(1)) Then table.Add(New BlockTableRecord With {.Name = parts(1)})
                 Case "L"
@@ -224,6 +230,7 @@ Namespace Teigha.DatabaseServices
                         e.Points.Add(New Point3d(c(0), c(1), c(2)))
                     Next
                     CType(table(parts(1)).Target, BlockTableRecord).AppendEntity(e)
+                    If parts.Length > 6 Then e.KeepHandle(Convert.ToInt64(parts(6), 16))
             End Select
         End Sub
     End Class

@@ -183,6 +183,11 @@ Namespace CadHost
             Return list
         End Function
 
+        ''' <summary>The nearest control to the right of the label, on its line.</summary>
+        Private Shared Function FieldBeside(label As Control) As Control
+            Return AllControls(label.Parent).Where(Function(x) Not TypeOf x Is Label AndAlso x.Left > label.Left AndAlso Math.Abs(x.Top - label.Top) < 12).OrderBy(Function(x) x.Left).FirstOrDefault()
+        End Function
+
         Private Shared Sub Act(form As Form, action As String)
             Dim eq = action.IndexOf("="c)
             Dim name = If(eq < 0, action, action.Substring(0, eq)).Trim()
@@ -193,6 +198,7 @@ Namespace CadHost
             ElseIf c Is Nothing Then
                 HostIO.WriteLine("[no control " & name & " on " & form.Name & "]")
             ElseIf eq >= 0 Then
+                If TypeOf c Is Label Then c = FieldBeside(c) ' "@File name:=..." types into the field the label names
                 c.Text = action.Substring(eq + 1)
             ElseIf TypeOf c Is CheckBox Then
                 CType(c, CheckBox).Checked = Not CType(c, CheckBox).Checked

@@ -98,8 +98,6 @@ Namespace ardLibraries
         Public Sub resetforchangeindrawing()
             drawingName?.drawingHasChanged()
             filePaths = Nothing
-            mysurface = Nothing
-            myCache = Nothing
         End Sub
     End Class
 

@@ -1,0 +1,52 @@
+''' <summary>Command parts .23 to .33.</summary>
+Public Class CommandParts3Tests
+    Private ReadOnly host As New Host
+    Private Shared ReadOnly Silent As String() = {"arduv7AddAppName", "arduV7Viewport", "CreatePolyfaceMesh", "CreateLoft", "CreateSurface", "CreateSolid", "ARDUV7copyLayout", "ARDUV7newCopy"}
+
+    <Fact>
+    Public Sub EveryCommandOfParts23To33IsGatedOrReachesItsWork()
+        Dim names = InParts(23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33)
+        host.MakeProject("Road.dwg")
+        ' The files the sample commands read, where the program names them.
+        Directory.CreateDirectory(host.PathOf("D:/ARD Data"))
+        File.WriteAllLines(host.PathOf("D:/ARD Data/OffsetPoly.txt"), {"0,0", "10,0", "10,10", "0,10"})
+        Directory.CreateDirectory(host.PathOf("C:/ardNetDataC3d 2013/1-5-2014"))
+        File.Copy(host.PathOf("Road.dwg"), host.PathOf("C:/ardNetDataC3d 2013/1-5-2014/crossingpipes.dwg"))
+        Directory.CreateDirectory(host.PathOf("c:"))
+        File.AppendAllText(host.PathOf("Road.dwg"), "B" & vbTab & "*Paper_Space5" & vbLf & "L" & vbTab & "Side-XS-5" & vbTab & "*Paper_Space5" & vbLf)
+        Dim outputs = RunAll(host, "Road.dwg", names.Concat({"SAVE"}))
+        Dim refused = CheckEach(outputs, names.Except(Silent))
+        Assert.Equal(214, refused.Count)
+        Assert.Contains("Licence manager: no licence is installed", outputs("arduAJEBShowLicenseManager"))
+        Assert.Contains("Compare results is turned on.", outputs("arduv7DataChecking"))
+        Assert.StartsWith("CADSTUB-DWG", File.ReadAllText(host.PathOf("c:/newLayout.dwg")))
+        Dim dwg = File.ReadAllText(host.PathOf("Road.dwg"))
+        For Each drawn In {"Viewport", "PolyFaceMesh", "Solid3d", "SubDMesh", "Polyline3d", "Polyline"}
+            Assert.Contains("Teigha.DatabaseServices." & drawn & vbTab, dwg)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OffsetPolyOffsetsInsideAndOutside()
+        host.MakeProject("Road.dwg")
+        Directory.CreateDirectory(host.PathOf("D:/ARD Data"))
+        File.WriteAllLines(host.PathOf("D:/ARD Data/OffsetPoly.txt"), {"0,0", "10,0", "10,10", "0,10"})
+        Dim drawn = host.Run("arduv7addpoly" & vbLf & "SAVE", "Road.dwg")
+        Dim handle = Text.RegularExpressions.Regex.Match(drawn, "Polyline (\w+) drawn").Groups(1).Value
+        host.Run("arduv7offsetpoly" & vbLf & handle & vbLf & "@txtDOffset=1" & vbLf & "@optBoth" & vbLf & "@cmdOK" & vbLf & "SAVE", "Road.dwg")
+        Dim polylines = File.ReadAllLines(host.PathOf("Road.dwg")).Where(Function(l) l.Contains("Teigha.DatabaseServices.Polyline" & vbTab)).Select(Function(l) l.Split(vbTab)(5)).ToList()
+        Assert.Contains("0,0,0;10,0,0;10,10,0;0,10,0", polylines)
+        Assert.Contains("1,1,0;9,1,0;9,9,0;1,9,0", polylines)
+        Assert.Contains("-1,-1,0;11,-1,0;11,11,0;-1,11,0", polylines)
+        Assert.Equal(3, polylines.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TestingFormShowsTheDrawingAndOpensTheGraphicsTest()
+        host.MakeProject("Road.dwg")
+        Dim output = host.Run("arduV7Testing" & vbLf & "@chkCOM" & vbLf & "@chkc3dsurf" & vbLf & "@cmdTest" & vbLf & "@OK" & vbLf & "@OK" & vbLf & "@cmdDraw", "Road.dwg")
+        Assert.Contains("COM Drawing name  " & host.PathOf("Road.dwg"), output)
+        Assert.Contains("List of surfaces EXIST", output)
+        Assert.Contains("[dialog frmTestGR", output)
+    End Sub
+End Class
