@@ -94,6 +94,30 @@ Public Class DataStorageTests
         Assert.Equal(False, Record("CSDDataExists")(0))
     End Sub
 
+    <Fact>
+    Public Sub SettingsFormRestoresDeletesAndDisconnectsVersions()
+        host.MakeProject("Road.dwg")
+        Dim drawing = host.PathOf("Road.dwg")
+        Behind(drawing, "@btnOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Dim guid = File.ReadAllLines(Path.Combine(zdatFolder(), "CSAProject.txt")).SkipWhile(Function(l) l <> "Project GUID:").ElementAt(1)
+        Dim storage = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "FennoVik")
+        Dim versions = {"2026-01-01 09:00 AM", "2026-02-01 10:00 AM"}.Select(Function(stamp, i)
+                                                                                 Dim folder = Path.Combine(storage, "Road_" & guid.Substring(0, 4) & i, "AdvRoads-10")
+                                                                                 Directory.CreateDirectory(folder)
+                                                                                 File.WriteAllLines(Path.Combine(folder, "CSAProject.txt"), {"Project Name:", "", "Project Description:", "", "Session Description:", "session " & i, "Project GUID:", guid, "Session Timestamp:", stamp})
+                                                                                 File.WriteAllText(Path.Combine(folder, "version.txt"), stamp)
+                                                                                 Return Path.GetDirectoryName(folder)
+                                                                             End Function).ToList()
+        Dim backups = Directory.GetFiles(storage, "DataBackup_*.zip").Length
+        Behind(drawing, "@lstVersions=2026-02-01 10:00 AM" & vbLf & "@Delete" & vbLf & "@Yes" & vbLf & "@OK" & vbLf &
+                        "@lstVersions=2026-01-01 09:00 AM" & vbLf & "@btnRestoreVersion" & vbLf & "@Yes" & vbLf & "@OK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.False(Directory.Exists(versions(1)))
+        Assert.Equal("2026-01-01 09:00 AM", File.ReadAllText(Path.Combine(host.DataFolder("Road.dwg"), "version.txt")))
+        Assert.Equal(backups + 1, Directory.GetFiles(storage, "DataBackup_*.zip").Length)
+        Behind(drawing, "@Reset Project GUID" & vbLf & "@Yes", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.DoesNotContain(guid, File.ReadAllText(Path.Combine(host.DataFolder("Road.dwg"), "CSAProject.txt")))
+    End Sub
+
     Private Shared Function zdatFolder() As String
         Return ardLibraries.modPublics.zdat.filePaths.datafolder
     End Function

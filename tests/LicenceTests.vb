@@ -40,7 +40,7 @@ Public Class LicenceTests
     <Fact>
     Public Sub SecondPartScreensToggleTheServerBoxAndClose()
         For Each screen As Form In {New Global.My.CSD.LicenseSelectForm, New Global.My.STREPLAN.LicenseSelectForm, New Global.My.STRASPEC.LicenseSelectForm, New Global.My.STRTopo.LicenseSelectForm}
-            Show(screen, "@floatingLicenseButton" & vbLf & "@Button1")
+            Show(screen, "@floatingLicenseButton" & vbLf & "@LinkLabel1" & vbLf & "@LinkLabel2" & vbLf & "@Button1")
             Assert.True(Find(Of GroupBox)(screen, "licenseServerBox").Enabled)
             Assert.False(screen.Visible)
             Show(screen, "@localLicenseButton" & vbLf & "@okButton" & vbLf & "@Button1")

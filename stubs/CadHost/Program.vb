@@ -109,10 +109,10 @@ Namespace CadHost
     End Module
 
     ''' <summary>Answers the dialogs that the plug-in shows, from input lines: "@name" clicks the button,
-    ''' ticks the box or picks the option whose name or caption is name; "@name=text" sets a control's
-    ''' text (of a list, it picks that item); a menu item is clicked by its name or caption. With no such line left, a message box gets its Cancel button (else its first) and a form
-    ''' is cancelled. One line is acted on at a time, on the topmost dialog, so that a dialog opened by
-    ''' a click is answered in turn.</summary>
+    ''' menu item or link, ticks the box or picks the option whose name or caption is name;
+    ''' "@name=text" sets a control's text (named by a label, the field beside it). With no such line
+    ''' left, a message box gets its Cancel button (else its first) and a form is cancelled. One line
+    ''' is acted on at a time, on the topmost dialog, so that a dialog opened by a click is answered in turn.</summary>
     Public Class DialogScript
         Private Shared ReadOnly shown As New List(Of Form)
         Private Shared WithEvents timer As Timer
@@ -192,7 +192,8 @@ Namespace CadHost
             Dim eq = action.IndexOf("="c)
             Dim name = If(eq < 0, action, action.Substring(0, eq)).Trim()
             Dim c = AllControls(form).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
-            Dim item = AllControls(form).OfType(Of ToolStrip)().SelectMany(Function(s) MenuItems(s.Items)).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
+            Dim strips = AllControls(form).OfType(Of ToolStrip)().Concat(AllControls(form).Select(Function(x) x.ContextMenuStrip).Where(Function(m) m IsNot Nothing))
+            Dim item = strips.SelectMany(Function(s) MenuItems(s.Items)).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.Text.Replace("&", ""), name, StringComparison.OrdinalIgnoreCase))
             If c Is Nothing AndAlso item IsNot Nothing Then
                 item.PerformClick()
             ElseIf c Is Nothing Then
@@ -206,6 +207,8 @@ Namespace CadHost
                 CType(c, RadioButton).Checked = True
             ElseIf TypeOf c Is Button Then
                 CType(c, Button).PerformClick()
+            ElseIf TypeOf c Is LinkLabel Then
+                GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New LinkLabelLinkClickedEventArgs(CType(c, LinkLabel).Links(0))})
             End If
         End Sub
     End Class
