@@ -89,9 +89,10 @@ Public Class DataStorageTests
         Assert.NotNull(Record("CSDDataStore"))
         Assert.Contains("arduv7InitCSD ", Application.DocumentManager.MdiActiveDocument.Pending)
 
-        Behind(drawing, "@btnSetDataFolderMode" & vbLf & "@Yes" & vbLf & "@btnOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
-        Assert.Null(Record("CSDDataStore"))
-        Assert.Equal(False, Record("CSDDataExists")(0))
+        ' Pack mode OFF, keeping the packed data: the drawing is no longer packed on save.
+        Behind(drawing, "@btnSetDataFolderMode" & vbLf & "@No" & vbLf & "@OK" & vbLf & "@btnOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings())
+        Assert.Equal(False, Record("CSDDataTag")(0))
+        Assert.NotNull(Record("CSDDataStore"))
     End Sub
 
     <Fact>

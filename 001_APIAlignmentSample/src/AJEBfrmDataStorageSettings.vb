@@ -337,6 +337,7 @@ Public Class AJEBfrmDataStorageSettings
                 End If
             End If
 
+            setTagDrawing(False)
             lblInfo.Text = "Pack mode: OFF"
         Catch ex As Exception
             MessageBox.Show("Error toggling OFF pack mode." & vbNewLine & vbNewLine & ex.Message, "Error")

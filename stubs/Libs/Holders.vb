@@ -7,9 +7,9 @@ Imports Teigha.DatabaseServices
 Namespace ardLibraries
     Partial Public Module modPublics
         Public belvetecTrans As New clsTranslation
-        ''' <summary>Forgets the project state, so the next command starts it again.</summary>
+        ''' <summary>The next command starts the project up again.</summary>
         Public Sub resetStartUp()
-            If zdat IsNot Nothing Then zdat.resetforchangeindrawing()
+            If zdat IsNot Nothing Then zdat.startUpCalled = False
         End Sub
     End Module
 
