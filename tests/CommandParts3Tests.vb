@@ -13,12 +13,16 @@ Public Class CommandParts3Tests
         Directory.CreateDirectory(host.PathOf("C:/ardNetDataC3d 2013/1-5-2014"))
         File.Copy(host.PathOf("Road.dwg"), host.PathOf("C:/ardNetDataC3d 2013/1-5-2014/crossingpipes.dwg"))
         Directory.CreateDirectory(host.PathOf("c:"))
+        Dim common = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "DORMELIA", "ARD", "Common", "common-10")
+        Directory.CreateDirectory(common)
+        File.WriteAllText(Path.Combine(common, "HOUSING KERB ONLY-LHS forclone.dwg"), "CADSTUB-DWG 1" & vbLf & "B" & vbTab & "KERB" & vbLf & "E" & vbTab & "KERB" & vbTab & "Teigha.DatabaseServices.Line" & vbTab & "0" & vbTab & vbTab & "0,0,0;1,0,0" & vbLf)
         File.AppendAllText(host.PathOf("Road.dwg"), "B" & vbTab & "*Paper_Space5" & vbLf & "L" & vbTab & "Side-XS-5" & vbTab & "*Paper_Space5" & vbLf)
         Dim outputs = RunAll(host, "Road.dwg", names.Concat({"SAVE"}))
         Dim refused = CheckEach(outputs, names.Except(Silent))
         Assert.Equal(214, refused.Count)
         Assert.Contains("Licence manager: no licence is installed", outputs("arduAJEBShowLicenseManager"))
         Assert.Contains("Compare results is turned on.", outputs("arduv7DataChecking"))
+        Assert.Contains("Copied 1 block definitions", outputs("arduv7IB"))
         Assert.StartsWith("CADSTUB-DWG", File.ReadAllText(host.PathOf("c:/newLayout.dwg")))
         Dim dwg = File.ReadAllText(host.PathOf("Road.dwg"))
         For Each drawn In {"Viewport", "PolyFaceMesh", "Solid3d", "SubDMesh", "Polyline3d", "Polyline"}
@@ -39,6 +43,15 @@ Public Class CommandParts3Tests
         Assert.Contains("1,1,0;9,1,0;9,9,0;1,9,0", polylines)
         Assert.Contains("-1,-1,0;11,-1,0;11,11,0;-1,11,0", polylines)
         Assert.Equal(3, polylines.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FileReadWriteRepeatsOnThePickedFile()
+        host.MakeProject("Road.dwg")
+        File.WriteAllLines(host.PathOf("data.txt"), {"a", "b"})
+        Assert.Contains("[message APIAlignmentSample: OK]", host.Run("arduV7filereadwrite" & vbLf & host.PathOf("data.txt") & vbLf & "3", "Road.dwg"))
+        Assert.Equal({"a", "b"}, File.ReadAllLines(host.PathOf("data.txt")))
+        Assert.Contains("Read error after 1", host.Run("arduV7filereadwrite" & vbLf & host.PathOf("missing.txt") & vbLf & "3", "Road.dwg"))
     End Sub
 
     <Fact>

@@ -33,6 +33,9 @@ Public Class GateTests
         Dim surface = Path.Combine(host.DataFolder("Road.dwg"), "dtm", "EXIST")
         Directory.Delete(surface)
         Assert.DoesNotContain("No valid licence", host.Run("arduv7BELVETEC_ModelViewer", "Road.dwg"))
+        Dim told = host.Run("arduv7AutoPlot", "Road.dwg")
+        Assert.Contains("This command requires a Surface to first be created in the drawing.", told)
+        Assert.DoesNotContain("No valid licence", told)
         Directory.CreateDirectory(surface)
         Assert.Contains("No valid licence", host.Run("arduv7BELVETEC_ModelViewer", "Road.dwg"))
     End Sub
