@@ -76,8 +76,6 @@ Namespace Bricscad.ApplicationServices
             Dim doc = DocumentManager.MdiActiveDocument
             Select Case name.ToUpperInvariant()
                 Case "DWGTITLED" : Return CShort(If(doc IsNot Nothing AndAlso doc.IsTitled, 1, 0))
-                Case "DWGNAME" : Return If(doc Is Nothing, "", Path.GetFileName(doc.Name))
-                Case "DWGPREFIX" : Return If(doc Is Nothing, "", Path.GetDirectoryName(doc.Name) & Path.DirectorySeparatorChar)
             End Select
             Dim value As Object = Nothing
             variables.TryGetValue(name, value)
@@ -116,7 +114,6 @@ Namespace Bricscad.ApplicationServices
 
         Public Event CommandWillStart As CommandEventHandler
         Public Event CommandEnded As CommandEventHandler
-        Public Event CommandCancelled As CommandEventHandler
 
         Friend Sub New(fileName As String, forReadOnly As Boolean)
             Name = Path.GetFullPath(fileName)
@@ -164,7 +161,6 @@ Namespace Bricscad.ApplicationServices
         Private ReadOnly docs As New List(Of Document)
         Private _active As Document
 
-        Public Event DocumentCreated As DocumentCollectionEventHandler
         Public Event DocumentActivated As DocumentCollectionEventHandler
         Public Event DocumentToBeDeactivated As DocumentCollectionEventHandler
         Public Event DocumentToBeDestroyed As DocumentCollectionEventHandler
@@ -192,7 +188,6 @@ Namespace Bricscad.ApplicationServices
         Public Function Open(fileName As String, forReadOnly As Boolean) As Document
             Dim doc As New Document(fileName, forReadOnly)
             docs.Add(doc)
-            RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(doc))
             MdiActiveDocument = doc
             Return doc
         End Function

@@ -15,9 +15,6 @@ Namespace Teigha.DatabaseServices
     Public Enum DxfCode
         Text = 1
         XTextString = 3
-        Real = 40
-        Int16 = 70
-        Int32 = 90
         Bool = 290
         BinaryChunk = 310
         Comment = 999
@@ -129,7 +126,6 @@ Namespace Teigha.DatabaseServices
     Partial Public Class Entity
         Inherits DBObject
         Public Property Layer As String = "0"
-        Public Property ColorIndex As Integer = 256
         Public Property BlockName As String = "*Model_Space"
     End Class
 

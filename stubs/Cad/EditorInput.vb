@@ -8,7 +8,6 @@ Namespace Bricscad.EditorInput
     Public Enum PromptStatus
         OK = 5100
         Cancel = -5002
-        None = 5000
         [Error] = -5001
     End Enum
 
@@ -80,13 +79,6 @@ Namespace Bricscad.EditorInput
             HostIO.WriteLine(text.Trim(ControlChars.Lf, ControlChars.Cr))
         End Sub
 
-        ''' <summary>Host side: a cursor move over the drawing.</summary>
-        Public Function MovePointer(x As Double, y As Double) As String
-            Dim e As New PointMonitorEventArgs
-            e.Context.RawPoint = New Point3d(x, y, 0)
-            RaiseEvent PointMonitor(Me, e)
-            Return e.ToolTipText.ToString()
-        End Function
 
         Public ReadOnly Property ActiveViewportId As ObjectId
             Get

@@ -21,7 +21,6 @@ End Namespace
 Namespace Teigha.DatabaseServices
     Public Enum LineWeight
         LineWeight000 = 0
-        ByLayer = -1
     End Enum
     Public Enum Poly3dType
         SimplePoly = 0
@@ -150,9 +149,7 @@ Namespace Teigha.DatabaseServices
     End Class
     Public Class FaceRecord
         Inherits Entity
-        Public ReadOnly Property VertexIndices As Short()
         Public Sub New(vertex1 As Short, vertex2 As Short, vertex3 As Short, vertex4 As Short)
-            VertexIndices = {vertex1, vertex2, vertex3, vertex4}
         End Sub
     End Class
     Public Class PolyFaceMesh
@@ -177,7 +174,6 @@ Namespace Teigha.DatabaseServices
     Public Class SubDMesh
         Inherits Entity
         Public Property Faces As New IntegerCollection
-        Public Property Smoothing As Integer
         ''' <summary>The entity's points as mesh vertices, one face over all of them.</summary>
         Public Shared Function GetObjectMesh(entity As Entity, faceter As MeshFaceterData) As MeshDataCollection
             Dim mesh As New MeshDataCollection
@@ -189,7 +185,6 @@ Namespace Teigha.DatabaseServices
         Public Sub SetSubDMesh(vertices As Point3dCollection, faces As IntegerCollection, smoothLevel As Integer)
             Points = vertices.ToList()
             Me.Faces = faces
-            Smoothing = smoothLevel
         End Sub
     End Class
 

@@ -39,11 +39,6 @@ Namespace BricscadApp
                 Entity.Layer = value
             End Set
         End Property
-        Public ReadOnly Property Handle As String
-            Get
-                Return Entity.Handle.ToString()
-            End Get
-        End Property
         Public Sub Delete()
             Entity.Erase()
         End Sub

@@ -28,8 +28,6 @@ Namespace Teigha.Runtime
 
     <Flags>
     Public Enum CommandFlags
-        Modal = 0
-        Transparent = 1
         UsePickSet = 2
         Redraw = 4
         DocExclusiveLock = &H4000

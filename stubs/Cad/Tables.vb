@@ -50,8 +50,6 @@ Namespace Teigha.DatabaseServices
 
     Public Class LayerTableRecord
         Inherits SymbolTableRecord
-        Public Property IsFrozen As Boolean
-        Public Property IsOff As Boolean
     End Class
 
     Public Class LayerTable
@@ -102,7 +100,6 @@ Namespace Teigha.DatabaseServices
                 Return New LayoutManager
             End Get
         End Property
-        Public Property CurrentLayout As String = "Model"
         ''' <summary>The layout's id, or a null id when the drawing has no layout of that name.</summary>
         Public Function GetLayoutId(name As String) As ObjectId
             Dim layouts = CType(HostApplicationServices.WorkingDatabase.LayoutDictionaryId.Target, DBDictionary)
