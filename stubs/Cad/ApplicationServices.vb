@@ -165,12 +165,6 @@ Namespace Bricscad.ApplicationServices
         Public Event DocumentToBeDeactivated As DocumentCollectionEventHandler
         Public Event DocumentToBeDestroyed As DocumentCollectionEventHandler
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return docs.Count
-            End Get
-        End Property
-
         Public Property MdiActiveDocument As Document
             Get
                 Return _active

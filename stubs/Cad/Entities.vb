@@ -101,14 +101,6 @@ Namespace Teigha.DatabaseServices
         Public Sub AddVertexAt(index As Integer, point As Point2d, bulge As Double, startWidth As Double, endWidth As Double)
             Points.Insert(index, New Point3d(point.X, point.Y, 0))
         End Sub
-        Public ReadOnly Property NumberOfVertices As Integer
-            Get
-                Return Points.Count
-            End Get
-        End Property
-        Public Function GetPoint2dAt(index As Integer) As Point2d
-            Return New Point2d(Points(index).X, Points(index).Y)
-        End Function
     End Class
 
     Public Class Polyline3d

@@ -23,9 +23,7 @@ Namespace Infralution.Licensing.Forms
     End Class
 
     Public Class AuthenticatedLicenseProvider
-        Public ReadOnly LicenseFile As String
         Public Sub New(parameters As String, licenseFile As String)
-            Me.LicenseFile = licenseFile
         End Sub
         Public Overridable Function AuthenticateKey(authenticationKey As String) As AuthenticatedLicense
             Return Nothing
