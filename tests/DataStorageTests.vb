@@ -119,6 +119,20 @@ Public Class DataStorageTests
         Assert.DoesNotContain(guid, File.ReadAllText(Path.Combine(host.DataFolder("Road.dwg"), "CSAProject.txt")))
     End Sub
 
+    <Fact>
+    Public Sub SaveAsOfAPackedDrawingPacksReadsBackAndMarksTheNewName()
+        PackedProject(host, "Road.dwg")
+        Threading.Thread.Sleep(1100)
+        host.Run("@Yes" & vbLf & "SAVEAS " & host.PathOf("Road2.dwg") & vbLf & "PLINE 0,0 1,1" & vbLf & "QSAVE", "Road.dwg")
+        Dim before = File.ReadAllText(host.PathOf("Road.dwg")), after = File.ReadAllText(host.PathOf("Road2.dwg"))
+        Assert.Contains("X" & vbTab & "CSDDataStore", after)
+        Assert.NotEqual(Stamp(before), Stamp(after))
+        Assert.Equal("packed", File.ReadAllText(Path.Combine(host.Folder, "Road2-Data", "AdvRoads-10", "notes.txt")))
+        Assert.True(File.Exists(host.PathOf("Road2.$op")))
+        Assert.Contains("Teigha.DatabaseServices.Polyline", after)
+        Assert.DoesNotContain("Teigha.DatabaseServices.Polyline", before)
+    End Sub
+
     Private Shared Function zdatFolder() As String
         Return ardLibraries.modPublics.zdat.filePaths.datafolder
     End Function

@@ -142,6 +142,11 @@ Namespace Bricscad.ApplicationServices
             Database.SaveAs(Name)
             IsTitled = True
         End Sub
+        ''' <summary>Host side: writes the drawing to another path, from then on its name.</summary>
+        Public Sub SaveAs(fileName As String)
+            _Name = Path.GetFullPath(fileName)
+            Save()
+        End Sub
         Public Sub CloseAndDiscard()
             Application.DocumentManager.Close(Me)
         End Sub

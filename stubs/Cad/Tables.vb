@@ -175,7 +175,8 @@ End Namespace
 Namespace Teigha.DatabaseServices
     Partial Public Class Database
         ' Layers, blocks, layouts and entities in the drawing file: "Y<tab>layer", "B<tab>block", "L<tab>layout<tab>block",
-        ' "E<tab>block<tab>type<tab>layer<tab>name=value;...<tab>x,y,z;...<tab>handle" (plain properties, points, handle).
+        ' "E<tab>block<tab>type<tab>layer<tab>name=value;...<tab>x,y,z;...<tab>handle[<tab>code=value...]" (plain properties,
+        ' points, handle, then each xdata value in a field of its own, e.g. "1001=CSD<tab>1000=DELTRI|1").
         ''' <summary>The entity with this handle in any block, or Nothing.</summary>
         Public Function FindEntity(handle As Long) As Entity
             Return CType(BlockTableId.Target, BlockTable).Records.OfType(Of BlockTableRecord)().SelectMany(Function(b) b.Entities).FirstOrDefault(Function(e) e.Handle.Value = handle AndAlso Not e.IsErased)
@@ -198,7 +199,8 @@ Namespace Teigha.DatabaseServices
                     Dim props = e.GetType().GetProperties().Where(Function(p) p.CanWrite AndAlso p.CanRead AndAlso p.GetIndexParameters().Length = 0 AndAlso (p.PropertyType.IsPrimitive OrElse p.PropertyType Is GetType(String)) AndAlso p.Name <> "Layer" AndAlso p.Name <> "BlockName")
                     sb.Append("E" & vbTab & b.Name & vbTab & e.GetType().FullName & vbTab & e.Layer & vbTab &
                               String.Join(";", props.Select(Function(p) p.Name & "=" & Convert.ToString(p.GetValue(e), inv))) & vbTab &
-                              String.Join(";", e.Points.Select(Function(p) p.X.ToString("R", inv) & "," & p.Y.ToString("R", inv) & "," & p.Z.ToString("R", inv))) & vbTab & e.Handle.ToString() & vbLf)
+                              String.Join(";", e.Points.Select(Function(p) p.X.ToString("R", inv) & "," & p.Y.ToString("R", inv) & "," & p.Z.ToString("R", inv))) & vbTab & e.Handle.ToString() &
+                              If(e.XData Is Nothing, "", String.Concat(e.XData.Select(Function(v) vbTab & v.TypeCode & "=" & Convert.ToString(v.Value, inv)))) & vbLf)
                 Next
             Next
         End Sub
@@ -228,7 +230,20 @@ Namespace Teigha.DatabaseServices
                     Next
                     CType(table(parts(1)).Target, BlockTableRecord).AppendEntity(e)
                     If parts.Length > 6 Then e.KeepHandle(Convert.ToInt64(parts(6), 16))
+                    If parts.Length > 7 Then e.XData = New ResultBuffer(parts.Skip(7).Select(Function(f) XDataValue(f.Split({"="c}, 2))).ToArray())
             End Select
         End Sub
+
+        ''' <summary>An xdata value of the drawing file: reals (1040-1042) and integers (1070, 1071) by their code, the rest text.</summary>
+        Private Shared Function XDataValue(field As String()) As TypedValue
+            Dim inv = Globalization.CultureInfo.InvariantCulture
+            Dim code = CInt(field(0))
+            Select Case code
+                Case 1040 To 1042 : Return New TypedValue(code, Double.Parse(field(1), inv))
+                Case 1070 : Return New TypedValue(code, Short.Parse(field(1), inv))
+                Case 1071 : Return New TypedValue(code, Integer.Parse(field(1), inv))
+                Case Else : Return New TypedValue(code, field(1))
+            End Select
+        End Function
     End Class
 End Namespace

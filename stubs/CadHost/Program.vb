@@ -1,12 +1,15 @@
 ' Stand-in for the CAD program: CadHost.exe <plug-in.dll> <drawing.dwg> [...]
 ' Opens the drawings (the last is active), loads the plug-in and initialises it, then runs each input
-' line as a command. Built-in commands: OPEN <path>, QSAVE, SAVE, CLOSE, QUIT.
+' line as a command. Built-in commands: OPEN <path>, QSAVE, SAVE, SAVEAS <path>, CLOSE, QUIT, and the drawing
+' edits ERASE <handle>..., MOVE <handle>... <dx,dy>, PLINE <x,y> <x,y>..., SETVAR <name> <value>.
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Bricscad.ApplicationServices
 Imports CadApp = Bricscad.ApplicationServices.Application
 Imports Teigha.Runtime
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
 
 Namespace CadHost
     Public Module Program
@@ -71,11 +74,51 @@ Namespace CadHost
                 HostIO.WriteLine("No drawing is open.")
                 Return name <> "QUIT"
             End If
+            Dim words = argument.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim inv = Globalization.CultureInfo.InvariantCulture
             doc.OnCommandWillStart(name)
             Select Case name
                 Case "QSAVE", "SAVE"
                     doc.Save()
                     HostIO.WriteLine("Saved " & doc.Name)
+                Case "SAVEAS"
+                    doc.SaveAs(argument)
+                    HostIO.WriteLine("Saved " & doc.Name)
+                Case "ERASE"
+                    For Each e In Picked(doc, words)
+                        e.Erase()
+                    Next
+                Case "MOVE"
+                    Dim d = words.Last().Split(","c).Select(Function(v) Double.Parse(v, inv)).ToArray()
+                    Using tr = doc.TransactionManager.StartTransaction()
+                        For Each e In Picked(doc, words.Take(words.Length - 1))
+                            CType(tr.GetObject(e.ObjectId, OpenMode.ForWrite), Entity).TransformBy(New Matrix3d({{1, 0, 0, d(0)}, {0, 1, 0, d(1)}, {0, 0, 1, 0}}))
+                        Next
+                        tr.Commit()
+                    End Using
+                Case "PLINE"
+                    ' Appended to model space first, then each vertex set in a modification of its own.
+                    Dim pline As New Polyline
+                    Using tr = doc.TransactionManager.StartTransaction()
+                        Dim blocks = CType(tr.GetObject(doc.Database.BlockTableId, OpenMode.ForRead), BlockTable)
+                        CType(tr.GetObject(blocks(BlockTableRecord.ModelSpace), OpenMode.ForWrite), BlockTableRecord).AppendEntity(pline)
+                        tr.AddNewlyCreatedDBObject(pline, True)
+                        tr.Commit()
+                    End Using
+                    For Each xy In words.Select(Function(w) w.Split(","c).Select(Function(v) Double.Parse(v, inv)).ToArray())
+                        Using tr = doc.TransactionManager.StartTransaction()
+                            CType(tr.GetObject(pline.ObjectId, OpenMode.ForWrite), Polyline).AddVertexAt(pline.Points.Count, New Point2d(xy(0), xy(1)), 0, 0, 0)
+                            tr.Commit()
+                        End Using
+                    Next
+                    HostIO.WriteLine("Polyline " & pline.Handle.ToString())
+                Case "SETVAR"
+                    If words(0).ToUpperInvariant() = "CANNOSCALE" Then
+                        Dim ratio = words(1).Split(":"c).Select(Function(v) Double.Parse(v, inv)).ToArray()
+                        doc.Database.Cannoscale = New AnnotationScale With {.Scale = ratio(0) / ratio(1)}
+                    Else
+                        CadApp.SetSystemVariable(words(0), words(1))
+                    End If
                 Case "CLOSE"
                     doc.CloseAndDiscard()
                     Return True
@@ -98,6 +141,16 @@ Namespace CadHost
             End Select
             doc.OnCommandEnded(name)
             Return True
+        End Function
+
+        ''' <summary>The entities of the drawing that the handles (hexadecimal) name; a handle that names none is reported.</summary>
+        Private Function Picked(doc As Document, hexHandles As IEnumerable(Of String)) As List(Of Entity)
+            Dim found As New List(Of Entity)
+            For Each h In hexHandles
+                Dim e = doc.Database.FindEntity(Convert.ToInt64(h, 16))
+                If e Is Nothing Then HostIO.WriteLine("No entity with handle " & h & ".") Else found.Add(e)
+            Next
+            Return found
         End Function
 
         ''' <summary>One instance of a command class per drawing, made on its first command.</summary>

@@ -9,6 +9,8 @@ Namespace VbMgdAcad2
             If value Is Nothing Then Return "Nothing"
             If TypeOf value Is String Then Return """" & CStr(value) & """"
             If TypeOf value Is Boolean Then Return CStr(value)
+            If TypeOf value Is Teigha.DatabaseServices.ObjectId Then Return CType(value, Teigha.DatabaseServices.ObjectId).Handle.ToString()
+            If TypeOf value Is Collections.IEnumerable Then Return "[" & String.Join(", ", CType(value, Collections.IEnumerable).Cast(Of Object)().Select(Function(v) Show(v))) & "]"
             If TypeOf value Is IFormattable Then Return CType(value, IFormattable).ToString(Nothing, CultureInfo.InvariantCulture)
             Return value.GetType().Name
         End Function
