@@ -24,6 +24,15 @@ Public Class DataStorageTests
     End Sub
 
     <Fact>
+    Public Sub PackWarnsOfBackupUntilItsBoxIsTicked()
+        host.MakeProject("Road.dwg")
+        Dim drawing = host.PathOf("Road.dwg")
+        Dim output = Behind(drawing, "@chkDontShowAgain" & vbLf & "@cmdOK", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageCSDData())
+        Assert.Contains("[dialog AJEBfrmDataStorageMsg: Civil Site Design Backup]", output)
+        Assert.DoesNotContain("AJEBfrmDataStorageMsg", Behind(drawing, "", Sub() AJEBCSDDataStorage.arduv7BELVETECPackageCSDData()))
+    End Sub
+
+    <Fact>
     Public Sub UnpackRestoresThePackedStateAndKeepsABackup()
         PackedProject(host, "Road.dwg")
         Dim notes = Path.Combine(host.DataFolder("Road.dwg"), "notes.txt")
