@@ -230,20 +230,8 @@ Namespace Teigha.DatabaseServices
                     Next
                     CType(table(parts(1)).Target, BlockTableRecord).AppendEntity(e)
                     If parts.Length > 6 Then e.KeepHandle(Convert.ToInt64(parts(6), 16))
-                    If parts.Length > 7 Then e.XData = New ResultBuffer(parts.Skip(7).Select(Function(f) XDataValue(f.Split({"="c}, 2))).ToArray())
+                    If parts.Length > 7 Then e.XData = New ResultBuffer(parts.Skip(7).Select(Function(f) New TypedValue(CInt(f.Split("="c)(0)), f.Substring(f.IndexOf("="c) + 1))).ToArray())
             End Select
         End Sub
-
-        ''' <summary>An xdata value of the drawing file: reals (1040-1042) and integers (1070, 1071) by their code, the rest text.</summary>
-        Private Shared Function XDataValue(field As String()) As TypedValue
-            Dim inv = Globalization.CultureInfo.InvariantCulture
-            Dim code = CInt(field(0))
-            Select Case code
-                Case 1040 To 1042 : Return New TypedValue(code, Double.Parse(field(1), inv))
-                Case 1070 : Return New TypedValue(code, Short.Parse(field(1), inv))
-                Case 1071 : Return New TypedValue(code, Integer.Parse(field(1), inv))
-                Case Else : Return New TypedValue(code, field(1))
-            End Select
-        End Function
     End Class
 End Namespace

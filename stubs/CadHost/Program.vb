@@ -75,7 +75,6 @@ Namespace CadHost
                 Return name <> "QUIT"
             End If
             Dim words = argument.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-            Dim inv = Globalization.CultureInfo.InvariantCulture
             doc.OnCommandWillStart(name)
             Select Case name
                 Case "QSAVE", "SAVE"
@@ -89,7 +88,7 @@ Namespace CadHost
                         e.Erase()
                     Next
                 Case "MOVE"
-                    Dim d = words.Last().Split(","c).Select(Function(v) Double.Parse(v, inv)).ToArray()
+                    Dim d = Numbers(words.Last(), ","c)
                     Using tr = doc.TransactionManager.StartTransaction()
                         For Each e In Picked(doc, words.Take(words.Length - 1))
                             CType(tr.GetObject(e.ObjectId, OpenMode.ForWrite), Entity).TransformBy(New Matrix3d({{1, 0, 0, d(0)}, {0, 1, 0, d(1)}, {0, 0, 1, 0}}))
@@ -105,7 +104,7 @@ Namespace CadHost
                         tr.AddNewlyCreatedDBObject(pline, True)
                         tr.Commit()
                     End Using
-                    For Each xy In words.Select(Function(w) w.Split(","c).Select(Function(v) Double.Parse(v, inv)).ToArray())
+                    For Each xy In words.Select(Function(w) Numbers(w, ","c))
                         Using tr = doc.TransactionManager.StartTransaction()
                             CType(tr.GetObject(pline.ObjectId, OpenMode.ForWrite), Polyline).AddVertexAt(pline.Points.Count, New Point2d(xy(0), xy(1)), 0, 0, 0)
                             tr.Commit()
@@ -114,7 +113,7 @@ Namespace CadHost
                     HostIO.WriteLine("Polyline " & pline.Handle.ToString())
                 Case "SETVAR"
                     If words(0).ToUpperInvariant() = "CANNOSCALE" Then
-                        Dim ratio = words(1).Split(":"c).Select(Function(v) Double.Parse(v, inv)).ToArray()
+                        Dim ratio = Numbers(words(1), ":"c)
                         doc.Database.Cannoscale = New AnnotationScale With {.Scale = ratio(0) / ratio(1)}
                     Else
                         CadApp.SetSystemVariable(words(0), words(1))
@@ -141,6 +140,11 @@ Namespace CadHost
             End Select
             doc.OnCommandEnded(name)
             Return True
+        End Function
+
+        ''' <summary>The numbers of a typed "x,y" or "1:n".</summary>
+        Private Function Numbers(text As String, separator As Char) As Double()
+            Return text.Split(separator).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)).ToArray()
         End Function
 
         ''' <summary>The entities of the drawing that the handles (hexadecimal) name; a handle that names none is reported.</summary>
