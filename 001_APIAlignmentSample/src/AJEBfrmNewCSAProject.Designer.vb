@@ -35,7 +35,7 @@ Partial Class AJEBfrmNewCSAProject
         Me.lblInfo.Name = "lblInfo"
         Me.lblInfo.Size = New System.Drawing.Size(360, 20)
         Me.lblInfo.TabIndex = 0
-        Me.lblInfo.Text = "This drawing is not yet a Civil Site Design project. Create one?"
+        Me.lblInfo.Text = "This drawing is not yet a project. Create one?"
         '
         'optDataFolder
         '
@@ -82,7 +82,7 @@ Partial Class AJEBfrmNewCSAProject
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.cmdCancel)
         Me.Name = "AJEBfrmNewCSAProject"
-        Me.Text = "New Civil Site Design Project"
+        Me.Text = "New Project"
         Me.ResumeLayout(False)
 
     End Sub

@@ -62,7 +62,7 @@ Public Module Module1
     ''' <summary>
     ''' The title of the program's message boxes.
     ''' </summary>
-    Public Const strAppName As String = "Civil Site Design"
+    Public Const strAppName As String = "APIAlignmentSample"
     Public _menuARDEdit As String = "CSD Edit Options"
     Public _menuARDDataDisplay As String = "CSD Data Options"
     Public _menuARDCreate As String = "CSD Create"

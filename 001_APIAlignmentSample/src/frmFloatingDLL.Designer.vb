@@ -38,7 +38,7 @@ Partial Class frmFloatingDLL
         Me.ClientSize = New System.Drawing.Size(284, 44)
         Me.Controls.Add(Me.Label1)
         Me.Name = "frmFloatingDLL"
-        Me.Text = "Civil Site Design"
+        Me.Text = "Plotting sections"
         Me.ResumeLayout(False)
 
     End Sub

@@ -34,7 +34,7 @@ Partial Class frmReadOnly
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(360, 20)
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "This drawing is open read-only. Civil Site Design commands cannot change it:"
+        Me.Label1.Text = "This drawing is open read-only. Commands cannot change it:"
         '
         'Label2
         '

@@ -198,7 +198,7 @@ Namespace ardLibraries
             Return If(String.IsNullOrEmpty(answer), Convert.ToString(defaultValue), answer)
         End Function
         Public Sub okMessage(message As String)
-            MsgBox(message, MsgBoxStyle.OkOnly, "Civil Site Design")
+            MsgBox(message, MsgBoxStyle.OkOnly, "APIAlignmentSample")
         End Sub
         Public Sub displayFile(fileName As String)
             HostIO.WriteLine(File.ReadAllText(fileName))
