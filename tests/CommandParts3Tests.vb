@@ -31,6 +31,20 @@ Public Class CommandParts3Tests
     End Sub
 
     <Fact>
+    Public Sub LayoutCopiesCarryTheLayoutsEntities()
+        host.MakeProject("Road.dwg")
+        File.AppendAllText(host.PathOf("Road.dwg"), "L" & vbTab & "Side-XS-5" & vbTab & "*Paper_Space5" & vbLf & "E" & vbTab & "*Paper_Space5" & vbTab & "Teigha.DatabaseServices.Line" & vbTab & "0" & vbTab & vbTab & "1,2,0;3,4,0" & vbLf)
+        Directory.CreateDirectory(host.PathOf("C:/ardNetDataC3d 2013/1-5-2014"))
+        File.Copy(host.PathOf("Road.dwg"), host.PathOf("C:/ardNetDataC3d 2013/1-5-2014/crossingpipes.dwg"))
+        Directory.CreateDirectory(host.PathOf("c:"))
+        Dim line = vbTab & "Teigha.DatabaseServices.Line" & vbTab & "0" & vbTab & vbTab & "1,2,0;3,4,0" & vbTab
+        host.Run("ARDUV7copyLayout", "Road.dwg")
+        Assert.Contains("E" & vbTab & "*Paper_SpacenewLayout" & line, File.ReadAllText(host.PathOf("c:/newLayout.dwg")))
+        host.Run("ARDUV7newCopy", "Road.dwg")
+        Assert.Contains("E" & vbTab & "*Model_Space" & line, File.ReadAllText(host.PathOf("c:/newLayout.dwg")))
+    End Sub
+
+    <Fact>
     Public Sub OffsetPolyOffsetsInsideAndOutside()
         host.MakeProject("Road.dwg")
         Directory.CreateDirectory(host.PathOf("D:/ARD Data"))

@@ -28,7 +28,7 @@ Public Class IfcExportTests
         Directory.CreateDirectory(Path.GetDirectoryName(styles))
         File.Delete(styles)
         Dim form As APIAlignmentSample.AJEBfrmIFCExport = Nothing
-        Behind(host.PathOf("Road.dwg"), "@btnRoadPartsStyle" & vbLf & "@btnOK" & vbLf & "@txtProjectName=Bypass" & vbLf & "@txtSiteName=Site A" & vbLf & "@btnCreateIFC" & vbLf & "@File name:=" & ifc & vbLf & "@Save",
+        Behind(host.PathOf("Road.dwg"), "@btnRoadPartsStyle" & vbLf & "@btnOK" & vbLf & "@txtProjectName=Bypass" & vbLf & "@txtSiteName=Site A" & vbLf & "@btnCreateIFC" & vbLf & "@Cancel" & vbLf & "@btnCreateIFC" & vbLf & "@File name:=" & ifc & vbLf & "@Save",
                Sub()
                    APIAlignmentSample.Module1.setPipeReference()
                    form = New APIAlignmentSample.AJEBfrmIFCExport
@@ -50,5 +50,15 @@ Public Class IfcExportTests
         Assert.Contains("'TotalModel'", text)
         Assert.Contains("IFCCOLOURRGB('EXIST',1,0,0)", text)
         Assert.DoesNotContain("'DESIGN'", text)
+    End Sub
+
+    <Fact>
+    Public Sub RoadPartStylesKeepANameWithCommas()
+        host.MakeProject("Road.dwg")
+        Dim styles = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "DORMELIA", "ARD", "Common", "common-10", "IFCRoadPartsStyles.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(styles))
+        File.WriteAllLines(styles, {"FPI-FPO, Footpath, left, SIDEWALK, L"})
+        Behind(host.PathOf("Road.dwg"), "@btnOK", Sub() Bricscad.ApplicationServices.Application.ShowModalDialog(New APIAlignmentSample.AJEBfrmIFCRoadPartsStyles))
+        Assert.Equal("FPI-FPO, Footpath, left, SIDEWALK, L", File.ReadAllLines(styles).Single())
     End Sub
 End Class

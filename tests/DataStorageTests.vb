@@ -1,4 +1,5 @@
 Imports Bricscad.ApplicationServices
+Imports Teigha.DatabaseServices
 Imports APIAlignmentSample
 
 ''' <summary>Project data packed into the drawing: pack, unpack, clear, settings, save/close/open.</summary>
@@ -45,6 +46,49 @@ Public Class DataStorageTests
                 Assert.Equal("changed", reader.ReadToEnd())
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnpackOfADamagedPackReinstatesTheBackup()
+        PackedProject(host, "Road.dwg")
+        Dim notes = Path.Combine(host.DataFolder("Road.dwg"), "notes.txt")
+        Dim twice As New MemoryStream
+        Using zip As New IO.Compression.ZipArchive(twice, IO.Compression.ZipArchiveMode.Create, True)
+            For Each content In {"first", "second"}
+                Using writer As New StreamWriter(zip.CreateEntry("AdvRoads-10/notes.txt").Open())
+                    writer.Write(content)
+                End Using
+            Next
+        End Using
+        ' A pack whose first value is not binary, and a zip that stops extracting at its second entry.
+        For Each damaged In {New TypedValue(DxfCode.Text, "text"), New TypedValue(DxfCode.BinaryChunk, twice.ToArray())}
+            File.WriteAllText(notes, "changed")
+            Dim output = Behind(host.PathOf("Road.dwg"), "@Yes", Sub()
+                                                                     Dim nod = CType(Application.DocumentManager.MdiActiveDocument.Database.NamedObjectsDictionaryId.GetObject(OpenMode.ForWrite), DBDictionary)
+                                                                     CType(nod.GetAt("CSDDataStore").GetObject(OpenMode.ForWrite), Xrecord).Data = New ResultBuffer(damaged)
+                                                                     AJEBCSDDataStorage.safeOpenMode = True
+                                                                     AJEBCSDDataStorage.arduv7BELVETECUnPackCSDData()
+                                                                 End Sub)
+            Assert.Contains("Backed up data has been reinstated.", output)
+            Assert.Equal("changed", File.ReadAllText(notes))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PackWhileTheModelViewerIsOpenKeepsTheDataFolder()
+        PackedProject(host, "Road.dwg")
+        Dim notes = Path.Combine(host.DataFolder("Road.dwg"), "notes.txt")
+        File.WriteAllText(notes, "changed")
+        Dim output = Behind(host.PathOf("Road.dwg"), "", Sub()
+                                                             VbMgdAcad2.Globals.clsVisualisationCollection.Add(New Object)
+                                                             Try
+                                                                 AJEBCSDDataStorage.arduv7BELVETECPackageCSDData()
+                                                             Finally
+                                                                 VbMgdAcad2.Globals.clsVisualisationCollection.Clear()
+                                                             End Try
+                                                         End Sub)
+        Assert.Contains("Please close Model Viewer before saving file.", output)
+        Assert.Equal("changed", File.ReadAllText(notes))
     End Sub
 
     <Fact>
@@ -140,6 +184,26 @@ Public Class DataStorageTests
         Assert.True(File.Exists(host.PathOf("Road2.$op")))
         Assert.Contains("Teigha.DatabaseServices.Polyline", after)
         Assert.DoesNotContain("Teigha.DatabaseServices.Polyline", before)
+    End Sub
+
+    <Fact>
+    Public Sub SessionsSavedUnderAnotherCultureAreListedInOrder()
+        host.MakeProject("Road.dwg")
+        Dim versions As List(Of Tuple(Of String, String, String)) = Nothing
+        Behind(host.PathOf("Road.dwg"), "", Sub()
+                                                Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ko-KR")
+                                                Try
+                                                    AJEBCSDDataStorage.LoadSession()
+                                                    AJEBCSDDataStorage.SaveSession()
+                                                    Directory.CreateDirectory(host.PathOf("Old/AdvRoads-10"))
+                                                    File.WriteAllLines(host.PathOf("Old/AdvRoads-10/CSAProject.txt"), {"Project GUID:", AJEBCSDDataStorage.projectGUID, "Session Timestamp:", "2026-01-01 09:00 PM"})
+                                                    versions = AJEBCSDDataStorage.FindProjectsWithNotes(host.Folder, AJEBCSDDataStorage.projectGUID)
+                                                Finally
+                                                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                                                End Try
+                                            End Sub)
+        Assert.Equal({host.PathOf("Old"), host.PathOf("Road-Data")}, versions.Select(Function(v) v.Item1))
     End Sub
 
     Private Shared Function zdatFolder() As String

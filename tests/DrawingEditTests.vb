@@ -11,7 +11,7 @@ Public Class DrawingEditTests
         "Polyline~0~Closed=False~0,20,0;50,20,0~1A4~1001=CSD~1000=XTAL|Road1",
         "Line~0~~5,5,0;9,9,0~1A5"}
 
-    Private ReadOnly Edits As String() = {"ERASE 1A0", "ERASE 1A1", "ERASE 1A2", "MOVE 1A3 5,5", "MOVE 1A5 1,1", "MOVE 1A4 2,0", "PLINE 0,0 5,0 5,5", "SETVAR CANNOSCALE 1:500", "SETVAR CANNOSCALE 1:500", "SAVE"}
+    Private ReadOnly Edits As String() = {"ERASE 1A0", "ERASE 1A1", "ERASE 1A2", "MOVE 1A3 5,5", "MOVE 1A5 1,1", "MOVE 1A4 2,0", "PLINE 0,0 5,0 5,5", "SETVAR CANNOSCALE 1:500", "SETVAR CANNOSCALE 1:500", "SAVE", "MOVE 1A4 1A5 1,1"}
 
     ''' <summary>Runs the edits on the drawing, with the entities added to it; returns what each edit printed.</summary>
     Private Function Edit(drawing As String) As String()
@@ -32,6 +32,8 @@ Public Class DrawingEditTests
         Assert.Matches("Polyline (\w+)\nroads.checkNewDriveway\(\1, Nothing\)", outputs(6))
         Assert.Contains("roads.setBELVETECDrawingScale(500)" & vbLf & "roads.BELVETECUpdateLabelsScale()" & vbLf & "roads.BELVETECUpdateCOGOPointsScale()" & vbLf & "roads.updateCSDLabels()", outputs(7))
         Assert.DoesNotContain("roads.", outputs(8))
+        Assert.Contains("roads.gripeditalignment(1A4, ""XTAL|Road1"")", outputs(10))
+        Assert.Contains("roads.checkPiping([1A5])", outputs(10))
         Dim dwg = File.ReadAllText(host.PathOf("Road.dwg"))
         Assert.Contains("2,20,0;52,20,0" & vbTab & "1A4" & vbTab & "1001=CSD" & vbTab & "1000=XTAL|Road1" & vbLf, dwg)
         Assert.DoesNotContain(vbTab & "1A0" & vbLf, dwg)

@@ -42,9 +42,10 @@ Public Class GateTests
 
     <Fact>
     Public Sub NewProjectFormCancelledStops()
-        Dim output = host.Run("SAVE" & vbLf & Licensed & vbLf & "@Cancel" & vbLf & "SAVE", "Road.dwg")
+        Dim output = host.Run("SAVE" & vbLf & Licensed & vbLf & "@Cancel" & vbLf & "arduv7BELVETECUpdateCOGOPointGroups" & vbLf & "@Cancel" & vbLf & "SAVE", "Road.dwg")
         Assert.Contains("[dialog AJEBfrmNewCSAProject", output)
         Assert.DoesNotContain("No valid licence", output)
+        Assert.DoesNotContain("roads.AJEBupdateCOGOPointGroups", output)
         Assert.DoesNotContain("ARDRUN", File.ReadAllText(host.PathOf("Road.dwg")))
     End Sub
 
@@ -55,5 +56,29 @@ Public Class GateTests
         Assert.Contains("roads.ZENRATORMoveFormsToMain()", output)
         Assert.Contains("roads.initCSDToolspace(Nothing)", output)
         Assert.Contains("roads.belvetecSetApplicationTitle(", output)
+    End Sub
+End Class
+
+''' <summary>The gate and the start-up set-up as a command meets them in the drawing.</summary>
+<Collection("Screens")>
+Public Class GateInProcessTests
+    Private ReadOnly host As New Host
+
+    <Fact>
+    Public Sub ChecksThatThrowStopTheCommand()
+        host.MakeProject("Road.dwg")
+        Dim passed = True
+        Behind(host.PathOf("Road.dwg"), "", Sub()
+                                                Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument = Nothing
+                                                passed = APIAlignmentSample.Module1.startUpChecks(False, False, True, True)
+                                            End Sub)
+        Assert.False(passed)
+    End Sub
+
+    <Fact>
+    Public Sub PipeEventsStayOnTheCollectionHandedToTheEngines()
+        host.MakeProject("Road.dwg")
+        Behind(host.PathOf("Road.dwg"), "", Sub() APIAlignmentSample.Module1.setPipeReference())
+        Assert.Same(ardLibraries.modPublics.pipeBridge, APIAlignmentSample.Module1.pipeCollectionGlobal)
     End Sub
 End Class

@@ -41,6 +41,10 @@ Public Class StartTests
         Dim opened = output.Substring(output.IndexOf("Command: OPEN"))
         Assert.Contains("roads.initCSD(Nothing)", opened.Substring(0, opened.IndexOf("Command: CLOSE")))
         Assert.Contains("roads.ClearToolspaces()", opened.Substring(opened.IndexOf("Command: CLOSE")))
+        ' A drawing that is not a project, closed before any project drawing was active.
+        File.WriteAllText(host.PathOf("Plain.dwg"), "CADSTUB-DWG 1" & vbLf)
+        output = host.Run("CLOSE", "Plain.dwg")
+        Assert.Contains("roads.ClearToolspaces()", output.Substring(output.IndexOf("Command: CLOSE")))
     End Sub
 
     <Fact>

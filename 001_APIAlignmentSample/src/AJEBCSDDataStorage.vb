@@ -73,8 +73,8 @@ Public Class AJEBCSDDataStorage
         End If
 
         ' The timestamp uses a 12-hour clock with an AM/PM marker. FindProjectsWithNotes parses it
-        ' with this same pattern.
-        sessionTimeStamp = DateTime.Now.ToString("yyyy-MM-dd hh:mm tt")
+        ' with this same pattern and culture.
+        sessionTimeStamp = DateTime.Now.ToString("yyyy-MM-dd hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
 
         ' The file is rewritten in full, with five header lines, each followed by its value.
         ' LoadSession reads them back in this fixed order.
@@ -177,8 +177,8 @@ Public Class AJEBCSDDataStorage
 
                                 ' After this loop, line holds the line that ended the description,
                                 ' so the checks below still handle a GUID or timestamp header that
-                                ' follows it.
-                                Do Until String.IsNullOrEmpty(line) OrElse line.StartsWith("Project GUID:") OrElse line.StartsWith("Session Timestamp:")
+                                ' follows it. Blank lines between paragraphs stay in the notes.
+                                Do Until line Is Nothing OrElse line.StartsWith("Project GUID:") OrElse line.StartsWith("Session Timestamp:")
                                     sb.AppendLine(line)
                                     line = reader.ReadLine()
                                 Loop
@@ -1211,14 +1211,17 @@ Public Class AJEBCSDDataStorage
         checkBackupOn()
 
         'First pack the CSD data
+        Dim packTimeStamp As String = getStringTag("CSDPackTimeStamp")
         write()
 
         Dim success As Boolean = False
         ' Both flags must be True. result alone is also True when the record is missing, but
-        ' success becomes True only when a stored value was actually read.
+        ' success becomes True only when a stored value was actually read. A pack timestamp that
+        ' write left unchanged means nothing was packed now, so an older pack is not unpacked
+        ' over the current data folder.
         Dim result As Boolean = getBoolTag("CSDDataExists", success)
 
-        If result And success Then
+        If result And success And getStringTag("CSDPackTimeStamp") <> packTimeStamp Then
             'CSD Data does exist in dwg
             success = False
             ' The data is unpacked straight after packing, so the working folder is rebuilt from
@@ -1484,12 +1487,15 @@ Public Class AJEBCSDDataStorage
                 File.Delete(filename)
             End If
 
-        Else
-            ' When no drawing data could be loaded, the safety backup is restored. Without a
-            ' backup, an empty folder with the AdvRoads-10 subfolder is created instead.
+        End If
+        If Not success Then
+            ' When no drawing data could be loaded or extracted, the safety backup is restored in
+            ' place of what was extracted. Without a backup, an empty folder with the AdvRoads-10
+            ' subfolder is created instead.
             If safeBackup Then
                 'Data failed to open and package method changed. Try to open from backup zip - if it exists
                 Try
+                    If Directory.Exists(dataFolderPath) Then Directory.Delete(dataFolderPath, True)
                     ZipFile.ExtractToDirectory(backupFolderPath, dataFolderPath)
                     MessageBox.Show("There was an issue loading packed data from the DWG. Backed up data has been reinstated.", "Safe Open")
                 Catch ex As System.Exception
@@ -1752,14 +1758,15 @@ Public Class AJEBCSDDataStorage
                             trans.Commit()
                         Catch ex As System.Exception
                             trans.Abort()
+                            Exit Function
                         End Try
                     End Using
                 End Using
 
             End Using
         End Using
-        ' This line is reached only when none of the early exits above fired. Those exits leave
-        ' success False and return Nothing.
+        ' This line is reached only when none of the early exits above fired and nothing threw.
+        ' Those exits leave success False and return Nothing.
         success = True
         Return data
 

@@ -124,11 +124,12 @@ Public Class AJEBfrmDataStorageSettings
         setTempFolderFrameDisplay()
 
         ' The checkbox is hidden and is forced on here. While loading is still True the
-        ' CheckedChanged handler does nothing, so the repack flag is set explicitly when pack mode
-        ' was on.
+        ' CheckedChanged handler does nothing, so the repack flag is set and the folder frame
+        ' enabled explicitly.
         If chkStoreDataInTemp.Checked = False Then
             If packModeONLoadStatus = True Then storeCSDDataChange = True
             chkStoreDataInTemp.Checked = True
+            setTempFolderFrameDisplay()
         End If
 
         belvetecTrans.evaluateForm(Me, True)
@@ -408,11 +409,14 @@ Public Class AJEBfrmDataStorageSettings
     End Sub
 
     Private Sub lblDataFolder_Click(sender As Object, e As EventArgs) Handles lblDataFolder.Click
-        Dim psi As New ProcessStartInfo With {
+        Try
+            Dim psi As New ProcessStartInfo With {
             .FileName = lblDataFolder.Text,
             .UseShellExecute = True
         }
-        Process.Start(psi)
+            Process.Start(psi)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub btnReset_Click(sender As Object, e As EventArgs) Handles btnReset.Click
@@ -483,6 +487,7 @@ Public Class AJEBfrmDataStorageSettings
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Deletion failed: " & ex.Message)
         End Try
 
     End Sub

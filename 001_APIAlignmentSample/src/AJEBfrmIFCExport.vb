@@ -77,15 +77,16 @@ Public Class AJEBfrmIFCExport
 
     Private Sub btnCreateIFC_Click(sender As Object, e As EventArgs) Handles btnCreateIFC.Click
         Dim ifcFileExisted As Boolean = False
-        ' Controls are never re-enabled; the form closes once the export returns.
-        disableControls()
         Dim filePath As String
         Using saveFileDialog As New SaveFileDialog()
             saveFileDialog.Filter = "IFC Files|*.ifc"
             saveFileDialog.Title = "Save IFC File"
-            saveFileDialog.ShowDialog()
+            ' A cancelled dialog leaves the form as it was, so another file can be chosen.
+            If saveFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
             filePath = saveFileDialog.FileName
         End Using
+        ' Controls are never re-enabled; the form closes once the export returns.
+        disableControls()
 
         Dim surfaceSettings As New Dictionary(Of String, Color)
         Dim strings As New List(Of String)

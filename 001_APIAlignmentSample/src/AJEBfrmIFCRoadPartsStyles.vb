@@ -21,9 +21,10 @@ Partial Public Class AJEBfrmIFCRoadPartsStyles
             Dim cd1 As String = rPart.CodePair
             Dim cd2 As String = ""
             ' A code pair such as "FPI-FPO" is shown as "FPI" and "FPO"; a pair without a dash
-            ' stays whole in the first column.
+            ' stays whole in the first column. Only the first dash splits, so "A-B-C" shows as "A"
+            ' and "B-C".
             If rPart.CodePair.Contains("-") Then
-                Dim pts() As String = rPart.CodePair.Split("-"c)
+                Dim pts() As String = rPart.CodePair.Split({"-"c}, 2)
                 If pts.Length >= 2 Then
                     cd1 = pts(0).Trim
                     cd2 = pts(1).Trim
@@ -98,12 +99,14 @@ Partial Public Class AJEBfrmIFCRoadPartsStyles
                 End If
 
                 ' The file order is code pair, display name, IFC type, side, which differs from
-                ' the grid's column order.
+                ' the grid's column order. A display name holding commas spreads over the extra
+                ' fields of a line with more than four.
                 Dim parts() As String = trimmed.Split(","c)
                 If parts.Length < 3 Then
                     ' Insufficient columns
                     Continue For
                 End If
+                Dim nameCommas As Integer = Math.Max(0, parts.Length - 4)
 
                 Dim rpStyle As New RoadPartStyle()
 
@@ -111,10 +114,10 @@ Partial Public Class AJEBfrmIFCRoadPartsStyles
                 rpStyle.CodePair = parts(0).Trim()
 
                 ' 2) DisplayName
-                rpStyle.DisplayName = parts(1).Trim()
+                rpStyle.DisplayName = String.Join(",", parts, 1, 1 + nameCommas).Trim()
 
                 ' 3) IfcRoadPartTypeEnum
-                Dim ifcTypeText As String = parts(2).Trim()
+                Dim ifcTypeText As String = parts(2 + nameCommas).Trim()
                 Dim ifcTypeVal As IfcRoadPartTypeEnum
                 If [Enum].TryParse(Of IfcRoadPartTypeEnum)(ifcTypeText, True, ifcTypeVal) Then
                     rpStyle.IfcType = ifcTypeVal
@@ -124,7 +127,7 @@ Partial Public Class AJEBfrmIFCRoadPartsStyles
 
                 ' 4) Side (optional 4th column)
                 If parts.Length >= 4 Then
-                    rpStyle.Side = parts(3).Trim()
+                    rpStyle.Side = parts(3 + nameCommas).Trim()
                 Else
                     rpStyle.Side = ""
                 End If

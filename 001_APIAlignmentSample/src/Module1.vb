@@ -345,10 +345,11 @@ Public Module Module1
 
         If zdat.logStartUpActions Then logStartUpStuff("Drainage Setup 1")
 
-        ' The pipe collection is updated as required.
+        ' The pipe collection is made only when there is none, so the handlers attached above
+        ' and pipeBridge stay on the collection that roads and drains are given.
         drains.passInRoads(roads)
         If zdat.logStartUpActions Then logStartUpStuff("Drainage Setup 2")
-        pipeCollectionGlobal = New clsCommunicatePipes
+        If pipeCollectionGlobal Is Nothing Then pipeCollectionGlobal = New clsCommunicatePipes
 
         roads.passInPipes(pipeCollectionGlobal)
         drains.passInPipes(pipeCollectionGlobal)
@@ -938,7 +939,10 @@ Public Module Module1
             If zdat.logStartUpActions Then logStartUpStuff("start up check licensing OK")
 
         Catch ex As Exception
+            ' A check that throws has not passed, so the command does not run.
             debugPrintException(ex)
+            result = startUpResult.unknownIssue
+            Return False
         End Try
         ' Each setup step has its own Try so one failure does not skip the rest. The workspace
         ' launch is not wrapped, so an exception from it reaches the caller. Everything here,

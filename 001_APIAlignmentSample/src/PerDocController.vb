@@ -99,9 +99,9 @@ Class PerDocController
             If zdat.disablePointMonitor Then
             Else
                 Try
-                    ' The monitor is attached to the editor of the active document, and
-                    ' Destroy removes it from whichever document is active then.
-                    Dim myed As Editor = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Editor
+                    ' The monitor is attached to this document's editor, and Destroy removes it
+                    ' from the same editor.
+                    Dim myed As Editor = _Document.Editor
                     If Not myed Is Nothing Then
                         AddHandler myed.PointMonitor, AddressOf Module1.MyPointMonitor
                     End If
@@ -252,13 +252,12 @@ Class PerDocController
     End Sub
 
     ''' <summary>
-    ''' Only the point monitor is detached here, from the editor of the document that is active
-    ''' at the time of the call.
+    ''' Only the point monitor is detached here, from this document's editor.
     ''' </summary>
     Public Sub Destroy()
         If addHandlers Then
             Try
-                Dim ed As Editor = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Editor
+                Dim ed As Editor = _Document.Editor
 
                 ' remove our event handler...
                 RemoveHandler ed.PointMonitor, AddressOf Module1.MyPointMonitor
@@ -986,11 +985,16 @@ Class PerDocController
                             polyLineModified = False
                             If gripEditAlignmentPolyline Then
                                 gripEditAlignmentPolyline = False
-                                ' All queued ids are passed the same gripEditXDATA, which
-                                ' holds the xdata of the most recently modified XTAL polyline.
+                                ' Each queued XTAL polyline is passed its own xdata. Any other
+                                ' queued id gets gripEditXDATA as it stands, the xdata of the last
+                                ' XTAL polyline before it.
                                 If polyLineObjID.Count > 0 Then
 
                                     For Each item As ObjectId In polyLineObjID
+                                        Dim itemXdata(0) As String
+                                        Dim itemDxfCode As Long
+                                        clsACW.getXData(item, itemXdata, itemDxfCode, fixforlong)
+                                        If UBound(itemXdata) >= 2 AndAlso Mid(itemXdata(2), 1, 4) = "XTAL" Then gripEditXDATA = itemXdata(2)
                                         If logIsOn Then
                                             logmessage("commandended", "roads.gripeditalignment " & gripEditXDATA)
                                         End If
@@ -1644,10 +1648,9 @@ Class PerDocController
             If isLine(e.DBObject.ToString) Then
                 Dim MyXdata(0) As String
                 clsACW.getXData(e.DBObject.ObjectId, MyXdata, mydxfcode, fixforlong)
-                ' Any line modification empties the polyline queue. If a command edits both
-                ' lines and polylines, commandEnded sees only the polylines modified after the
-                ' last line.
-                polyLineObjID.Clear()
+                ' A line modification empties the polyline queue only of ids left from an earlier
+                ' command; polylines modified in this command stay queued for commandEnded.
+                If Not polyLineModified Then polyLineObjID.Clear()
                 If logIsOn Then
                     logmessage("ObjectModifed", "Line")
                 End If

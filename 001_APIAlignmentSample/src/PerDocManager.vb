@@ -286,6 +286,7 @@ Public Class PerDocManager
                             resetStartUp()
                         End If
                     Catch ex As Exception
+                        zdat.calledFromPluginInitialisation = False
                     End Try
                 End If
             End If
@@ -399,7 +400,8 @@ Public Class PerDocManager
         zdat.ignoreAlignmentModifyEvent = False
         If _Controllers.ContainsKey(e.Document) Then
             Try
-                zdat.drawingName.clearDrawingName()
+                ' No drawing name is held until a project drawing has been activated.
+                If zdat.drawingName IsNot Nothing Then zdat.drawingName.clearDrawingName()
                 roads.cleanupFloatingWindows() ' to close all the manager floating window
                 AJEBCSDDataStorage.deleteTempDWGOpenFile()
                 If e.Document.Name = "Drawing1.dwg" Then
@@ -438,6 +440,7 @@ Public Class PerDocManager
             'check if the application is already registered
             If keyName.Equals(AppName, StringComparison.OrdinalIgnoreCase) Then
                 keyApplications.Close()
+                keyRoot.Close()
                 ' An existing entry is left unchanged, including its LOADER path.
                 Exit Sub
             End If
@@ -451,7 +454,9 @@ Public Class PerDocManager
         key.SetValue("LOADER", pluginDllName, Microsoft.Win32.RegistryValueKind.String)
         ' MANAGED = 1 marks the loader as a .NET assembly.
         key.SetValue("MANAGED", 1, Microsoft.Win32.RegistryValueKind.DWord)
+        key.Close()
         keyApplications.Close()
+        keyRoot.Close()
     End Sub
 
     <Teigha.Runtime.CommandMethod("UnregisterMe")>

@@ -285,11 +285,9 @@ Public Sub arduv7AJEBStringerTopoDefaults()
         startUpChecks(False, True, True, True, _result, "|CPR")
 
         Try
-            ' The Catch is empty, so any exception from this call is discarded without being
-            ' logged.
             roads.mlDataCollection(Nothing)
         Catch ex As Exception
-
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Finally
         End Try
 
@@ -384,11 +382,10 @@ Public Sub arduv7AJEBUpdateAllSubgradeModels()
             ' an exception thrown by the checks is caught as well.
             If startUpChecks(True, True, False, False, result, "|CRPZ") = False Then Return
             setRoadReference()
-            ' The Catch is empty, so a failure in the checks or the update ends the command
-            ' silently.
+            ' A failure in the checks or the update is logged and ends the command.
             roads.arduv7AJEBUpdateAllSubgradeModels()
         Catch ex As Exception
-
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
 
 

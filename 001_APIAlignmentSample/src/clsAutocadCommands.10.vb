@@ -136,7 +136,7 @@ Partial Public Class clsAutocadCommands
         ' Only entries whose trimmed text starts with "A" are scanned. Because of Option Compare
         ' Text, the "A" and "I" tests also match "a" and "i". The "I" search runs over the
         ' untrimmed entry, so leading spaces are walked but never match. An empty or all-blank
-        ' alignmentname1 skips the whole scan.
+        ' alignmentname1 skips the whole scan; either way the plotting below runs.
         If (Trim$(alignmentname1) <> "") Then
             Dim nam2() = Split(alignmentname1, "|")
             For Each roadalignment2 In nam2
@@ -145,11 +145,10 @@ Partial Public Class clsAutocadCommands
                     For len2 = 1 To Len(instring)
                         If Mid$(instring, len2, 1) = "I" Then
                             zdat.myDefaults.mUnits = "Imperial"
-                            ' The first matching entry sets the units to Imperial and returns from
-                            ' the command. Pipe listing, plotting and ontop() are all skipped for
-                            ' that run. Example: "B1|A-Imp" stops on the second entry because of
-                            ' its "I"; "A1|AZ" falls through to plotting.
-                            Return
+                            ' A matching entry sets the units to Imperial and leaves only the
+                            ' character scan. Example: "B1|A-Imp" sets Imperial on the second
+                            ' entry because of its "I"; "A1|AZ" leaves the units as they were.
+                            Exit For
                         End If
                     Next
                 End If
@@ -179,7 +178,7 @@ Partial Public Class clsAutocadCommands
         If checkCommand("arduv7PlotSections") Then Return
 
         ' Same scan as in arduv7AutoPlot. An "A" entry containing an "I" (either case) sets
-        ' Imperial units and returns before any section plotting.
+        ' Imperial units before the section plotting.
         If (Trim$(alignmentname1) <> "") Then
             Dim nam2() = Split(alignmentname1, "|")
             For Each roadalignment2 In nam2
@@ -188,9 +187,9 @@ Partial Public Class clsAutocadCommands
                     For len2 = 1 To Len(instring)
                         If Mid$(instring, len2, 1) = "I" Then
                             zdat.myDefaults.mUnits = "Imperial"
-                            ' Leaves the command here, so the Try block and ontop() below never
-                            ' run on this path.
-                            Return
+                            ' Leaves only the character scan; the Try block and ontop() below
+                            ' still run.
+                            Exit For
                         End If
                     Next
                 End If

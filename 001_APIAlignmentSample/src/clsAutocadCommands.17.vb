@@ -368,6 +368,7 @@ Partial Public Class clsAutocadCommands
             ' leaves the dialog. An exception thrown while the form is built or shown goes to the
             ' handlers below.
             Application.ShowModalDialog(frm)
+            frm.Dispose()
         Catch ex46 As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
             debugPrintException(ex46)

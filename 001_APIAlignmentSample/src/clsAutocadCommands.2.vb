@@ -301,7 +301,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7AJEBCogoPointsByPoly()
         Catch ex As Exception
-
+            debugPrintException(ex)
         End Try
     End Sub
 
@@ -310,7 +310,7 @@ Partial Public Class clsAutocadCommands
         Try
             roads.arduv7AJEBUpdatePointAttributes()
         Catch ex As Exception
-
+            debugPrintException(ex)
         End Try
     End Sub
     <CommandMethod("arduv7AJEBInitOverrules")>
@@ -318,7 +318,7 @@ Partial Public Class clsAutocadCommands
         Try
             roads.AJEBInitOverrules()
         Catch ex As Exception
-
+            debugPrintException(ex)
         End Try
     End Sub
     <CommandMethod("arduv7AJEBCodeSetConverter")>

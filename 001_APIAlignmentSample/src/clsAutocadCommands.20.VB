@@ -447,7 +447,7 @@ Partial Public Class clsAutocadCommands
                     For lll = 1 To Len(ss1)
                         If Mid(ss1, lll, 1) = "I" Then
                             zdat.myDefaults.mUnits = "Imperial"
-                            Exit Sub
+                            Exit For
                         End If
                     Next lll
                 End If

@@ -283,8 +283,12 @@ Partial Public Class clsAutocadCommands
 		End If
 
 		Dim repeatText As String = Trim(myInputBox("Repeat number", 100, Nothing))
-		' A blank count also ends the command before any file is opened.
+		' A blank count also ends the command before any file is opened, as does one that is not a
+		' number or lies outside the Integer range.
 		If repeatText = "" Then
+			Exit Sub
+		End If
+		If Not IsNumeric(repeatText) OrElse Math.Abs(CDbl(repeatText)) > Integer.MaxValue Then
 			Exit Sub
 		End If
 

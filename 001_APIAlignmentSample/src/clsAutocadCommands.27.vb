@@ -499,6 +499,7 @@ Partial Public Class clsAutocadCommands
                         objCollection = objPL.Offset(AreaX * offsetDistance)
                     Catch ex As Exception
                         MsgBox(GETTEXT(-9999, "Error. Offset is too large ") & fpol.txtDOffset.Text, vbOKOnly, "Civil Site Design")
+                        objPL.Delete()
                         Exit Sub
                     End Try
                     ' Offset returns an array that can hold several polylines, and every one goes
@@ -514,6 +515,7 @@ Partial Public Class clsAutocadCommands
                         objCollection = objPL.Offset(-AreaX * offsetDistance)
                     Catch ex As Exception
                         MsgBox(GETTEXT(-9999, "Error. Offset is too large ") & fpol.txtDOffset.Text, vbOKOnly, "Civil Site Design")
+                        objPL.Delete()
                         Exit Sub
                     End Try
                     For i As Integer = 0 To UBound(objCollection)

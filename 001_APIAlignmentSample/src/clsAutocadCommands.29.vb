@@ -479,6 +479,9 @@ Partial Public Class clsAutocadCommands
                     ' the new layout is discarded and nothing is saved. The working database has
                     ' already been restored by this point.
                     ed.WriteMessage("Layout named ""Layout1"" does not exist in current dwg")
+                    ' The new database is released after the transaction that is open on it.
+                    destTransaction.Dispose()
+                    destDataBase.Dispose()
                     Exit Sub
                 End If
 
@@ -505,8 +508,9 @@ Partial Public Class clsAutocadCommands
 
                 Dim idArr As IdMapping = New IdMapping()
                 ' MangleName gives clashing symbol records a changed name instead of replacing
-                ' them. The entities are appended to the new layout's block table record.
-                destDataBase.WblockCloneObjects(icol, newLayout.BlockTableRecordId, idArr,
+                ' them. The clone is called on the current drawing, which owns the ids, and the
+                ' entities are appended to the new layout's block table record.
+                sourceDatabase.WblockCloneObjects(icol, newLayout.BlockTableRecordId, idArr,
                                               Teigha.DatabaseServices.DuplicateRecordCloning.MangleName, False)
 
                 ' The source transaction only read objects. The destination commit follows it, and
@@ -517,6 +521,7 @@ Partial Public Class clsAutocadCommands
             destTransaction.Commit()
             destDataBase.SaveAs("c:\newLayout.dwg", DwgVersion.Current)
         End Using
+        destDataBase.Dispose()
     End Sub
 
     ''' <summary>
@@ -568,7 +573,10 @@ Partial Public Class clsAutocadCommands
                 ' make sure the given layout name exists
                 If Not layouts1.Contains(cLayoutName) Then
                     ed.WriteMessage("Layout named ""Layout1"" does not exist in current dwg")
-                    ' Leaving here disposes both transactions uncommitted and skips SaveAs.
+                    ' Leaving here disposes both transactions uncommitted and skips SaveAs. The side
+                    ' database is released after the transaction that is open on it.
+                    sTransaction.Dispose()
+                    sourceDatabase1.Dispose()
                     Exit Sub
                 End If
 
@@ -591,8 +599,9 @@ Partial Public Class clsAutocadCommands
                 Next
 
                 Dim idArr As IdMapping = New IdMapping()
-                ' The entities land in model space of the side database, not in a layout.
-                sourceDatabase1.WblockCloneObjects(icol, sblockTabRec1.ObjectId, idArr,
+                ' The clone is called on the current drawing, which owns the ids. The entities
+                ' land in model space of the side database, not in a layout.
+                sourceDatabase.WblockCloneObjects(icol, sblockTabRec1.ObjectId, idArr,
                                                    Teigha.DatabaseServices.DuplicateRecordCloning.MangleName, False)
 
                 curTransaction.Commit()
@@ -601,6 +610,7 @@ Partial Public Class clsAutocadCommands
             sTransaction.Commit()
             sourceDatabase1.SaveAs("c:\newLayout.dwg", DwgVersion.Current)
         End Using
+        sourceDatabase1.Dispose()
     End Sub
 
 

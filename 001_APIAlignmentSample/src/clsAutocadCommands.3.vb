@@ -321,11 +321,11 @@ Partial Public Class clsAutocadCommands
         Const drawingCheck As Boolean = True
         Const objectCheck As Boolean = True
 
-        ' startUp is given the value success before the call. The commands that test the return
-        ' value pass it without a starting value.
+        ' startUp is given the value success before the call. The other commands pass it without
+        ' a starting value.
         startUp = startUpResult.success
 
-        startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR")
+        If Not startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR") Then Exit Sub
 
         Dim doc As Bricscad.ApplicationServices.Document = acWinApplication.DocumentManager.MdiActiveDocument
         Dim db As acRxDatabase = doc.Database
@@ -772,7 +772,7 @@ Partial Public Class clsAutocadCommands
         ' Universal Startup Checks
         startUp = startUpResult.success
 
-        startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR")
+        If Not startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR") Then Exit Sub
 
         Try
 
@@ -821,7 +821,7 @@ Partial Public Class clsAutocadCommands
             roads.BELVETECCorridorSync()
 
         Catch ex As System.Exception
-
+            debugPrintException(ex)
         End Try
 
     End Sub
@@ -859,7 +859,7 @@ Partial Public Class clsAutocadCommands
         ' Universal Startup Checks
         startUp = startUpResult.success
 
-        startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR")
+        If Not startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR") Then Exit Sub
 
         Try
 
@@ -994,7 +994,7 @@ Partial Public Class clsAutocadCommands
         ' Universal Startup Checks
         startUp = startUpResult.success
 
-        startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR")
+        If Not startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR") Then Exit Sub
 
         Try
 
@@ -1024,7 +1024,7 @@ Partial Public Class clsAutocadCommands
         ' Universal Startup Checks
         startUp = startUpResult.success
 
-        startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR")
+        If Not startUpChecks(commandInProgress, toolspaceCheck, drawingCheck, objectCheck, startUp, "|CPR") Then Exit Sub
 
         Try
 

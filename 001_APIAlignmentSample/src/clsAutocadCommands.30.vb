@@ -216,6 +216,10 @@ Application.DocumentManager.MdiActiveDocument
             SrfArr(4) = srf
             srf = addsurface(pts(1), pts(5), pts(8), pts(4))
             SrfArr(5) = srf
+            ' The surfaces are not appended to the drawing, so they are released here.
+            For Each srf In SrfArr
+                srf.Dispose()
+            Next
             Using sol As Solid3d = New Solid3d()
                 btr.AppendEntity(sol)
                 tr.AddNewlyCreatedDBObject(sol, True)
@@ -233,9 +237,8 @@ Application.DocumentManager.MdiActiveDocument
     ''' </summary>
     Public Function addsurface(ByVal p1 As Point3d, ByVal p2 As Point3d, ByVal p3 As Point3d, ByVal p4 As Point3d) As Surface
         Dim f As Face = New Face(p1, p2, p3, p4, True, True, True, True)
-        Dim s As Surface = New Surface
+        Dim s As Surface = Surface.CreateFrom(f)
         s.SetDatabaseDefaults()
-        s = Surface.CreateFrom(f)
         Return s
     End Function
 
@@ -257,6 +260,7 @@ Application.DocumentManager.MdiActiveDocument
         End If
 
         Dim ltr As Transaction = dbTM.StartTransaction()
+        ltr.Dispose()
     End Sub
 
     <CommandMethod("VPTOMSVB", CommandFlags.UsePickSet)> _

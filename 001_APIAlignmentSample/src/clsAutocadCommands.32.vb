@@ -110,7 +110,7 @@ Partial Public Class clsAutocadCommands
 
         End If
 
-        If Not checkCommand("arduv7NPDeleteNode") = True Then
+        If Not checkCommand("arduv7NPDeletePipe") = True Then
 
             Try
 

@@ -353,6 +353,7 @@ Partial Public Class clsAutocadCommands
             End If
             iniHandler.addAmendItem("Accel", state)
         End If
+        dlg.Dispose()
     End Sub
 
     <CommandMethod("arduv7InsertText")>

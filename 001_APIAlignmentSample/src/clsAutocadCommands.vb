@@ -237,6 +237,7 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             roads.arduv7BELVETECSpecialDrainsEditor()
         Catch ex As System.Exception
+            debugPrintException(ex)
             Return
         End Try
     End Sub
@@ -301,6 +302,7 @@ Partial Public Class clsAutocadCommands
         Try
             AJEBCSDDataStorage.arduv7BELVETECUnPackCSDData()
         Catch ex As System.Exception
+            debugPrintException(ex)
             Return
         End Try
 
@@ -319,6 +321,7 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             AJEBCSDDataStorage.arduv7BELVETECPackageDataSettings()
         Catch ex As System.Exception
+            debugPrintException(ex)
             Return
         End Try
     End Sub
@@ -329,6 +332,7 @@ Partial Public Class clsAutocadCommands
         Try
             AJEBCSDDataStorage.arduv7BELVETECClearPackageCSDData()
         Catch ex As System.Exception
+            debugPrintException(ex)
             Return
         End Try
 

@@ -147,10 +147,11 @@ Namespace Teigha.DatabaseServices
             Return layout.ObjectId
         End Function
 
-        ''' <summary>Copies the objects (blocks with their entities, or entities) into the owner.</summary>
+        ''' <summary>Copies objects of this database (blocks with their entities, or entities) into the owner, which may be in another.</summary>
         Public Sub WblockCloneObjects(ids As ObjectIdCollection, ownerId As ObjectId, mapping As IdMapping, cloning As DuplicateRecordCloning, deferTranslation As Boolean)
             Dim owner = ownerId.Target
             For Each id In ids
+                If id.Database IsNot Me Then Throw New InvalidOperationException("eWrongDatabase: the objects to clone belong to another database.")
                 If TypeOf id.Target Is BlockTableRecord Then
                     Dim source = CType(id.Target, BlockTableRecord)
                     Dim table = CType(owner, BlockTable)

@@ -501,6 +501,7 @@ Public Class MyPlugin
 
                         uSFoot = setUpUSFUUT()
                         mSurface.readInXml(surfaceXML, myWarnings, uSFoot)
+                        zdat.filePaths = tempFPs
                     End If
 
                 End If
