@@ -1,10 +1,10 @@
-''' <summary>Command parts .12 to .22.</summary>
+''' <summary>The eleven command parts from LabelsSectionsAndRoundabouts to DrainageNetworks.</summary>
 Public Class CommandParts2Tests
     Private ReadOnly host As New Host
 
     <Fact>
-    Public Sub EveryCommandOfParts12To22IsGatedOrReachesItsWork()
-        Dim names = InParts(12, 13, 14, 15, 16, 17, 18, 19, 20, 21, 22)
+    Public Sub EveryCommandOfTheNextElevenPartsIsGatedOrReachesItsWork()
+        Dim names = InParts("LabelsSectionsAndRoundabouts", "DrivewaysXDataAndPolylineHooks", "SubgradeFilesAndReports", "MaterialsVolumesAndSections", "SubgradeLoadsAndStandardsChecks", "RoadModelsAndCutFill", "PlotSetupAndDataPaths", "RandomLabelsAndComplexVolumes", "GenioSetOutAndModelBuild", "CrossSectionViewerAndTests", "DrainageNetworks")
         host.MakeProject("Road.dwg")
         ' A layout with two viewports and a layer "red", for the viewport layer test.
         File.AppendAllText(host.PathOf("Road.dwg"), "Y" & vbTab & "red" & vbLf & "B" & vbTab & "*Paper_Space0" & vbLf & "L" & vbTab & "CSDLayout" & vbTab & "*Paper_Space0" & vbLf &

@@ -1,11 +1,11 @@
-''' <summary>Command parts .23 to .33.</summary>
+''' <summary>The eleven command parts from DrainagePlanLabelsAndRiverProfiles to EpanetTanksAndDrawingTags.</summary>
 Public Class CommandParts3Tests
     Private ReadOnly host As New Host
     Private Shared ReadOnly Silent As String() = {"arduv7AddAppName", "arduV7Viewport", "CreatePolyfaceMesh", "CreateLoft", "CreateSurface", "CreateSolid", "ARDUV7copyLayout", "ARDUV7newCopy"}
 
     <Fact>
-    Public Sub EveryCommandOfParts23To33IsGatedOrReachesItsWork()
-        Dim names = InParts(23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33)
+    Public Sub EveryCommandOfTheLastElevenPartsIsGatedOrReachesItsWork()
+        Dim names = InParts("DrainagePlanLabelsAndRiverProfiles", "CheckingObjectsAndDriveways", "ViewportsAndMultiPlots", "DrivewaysDataSharingAndTests", "SubgradeShapesProfilesAndLicenceForms", "LotAndChainageLabels", "CodeLookupAndLayoutCopies", "SolidsMeshesAndTextNotes", "WaterSupplyNetworks", "WaterSupplyEditingAndExports", "EpanetTanksAndDrawingTags")
         host.MakeProject("Road.dwg")
         ' The files the sample commands read, where the program names them.
         Directory.CreateDirectory(host.PathOf("D:/ARD Data"))

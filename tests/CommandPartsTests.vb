@@ -1,10 +1,10 @@
-''' <summary>Command parts .2 to .11.</summary>
+''' <summary>The ten command parts from StringerAndCogo to DefaultsTemplatesAndVolumes.</summary>
 Public Class CommandPartsTests
     Private ReadOnly host As New Host
 
     <Fact>
-    Public Sub EveryCommandOfParts2To11IsGatedOrReachesItsWork()
-        Dim names = InParts(2, 3, 4, 5, 6, 7, 8, 9, 10, 11).OrderBy(Function(n) n = "arduv7RemoveARDRunFlag").ToList()
+    Public Sub EveryCommandOfTheFirstTenPartsIsGatedOrReachesItsWork()
+        Dim names = InParts("StringerAndCogo", "CogoPointsAndCorridors", "StringerSurfacesAndHelp", "HecRasBatchAndSurfaceTools", "QuadMenuExcelAndSubgrade", "AlignmentToolsAndDTM", "AlignmentsAndGrading", "RoadSettingsAndLayerLists", "PlottingAndReports", "DefaultsTemplatesAndVolumes").OrderBy(Function(n) n = "arduv7RemoveARDRunFlag").ToList()
         host.MakeProject("Road.dwg")
         Dim outputs = RunAll(host, "Road.dwg", names.Concat({"SAVE"}))
         Dim refused = CheckEach(outputs, names.Take(names.Count - 1))
@@ -14,7 +14,7 @@ Public Class CommandPartsTests
     End Sub
 End Class
 
-''' <summary>Own work of parts .2 to .11 that runs past its licence check (forms of the program).</summary>
+''' <summary>Own work of the ten parts above that runs past its licence check (forms of the program).</summary>
 <Collection("Screens")>
 Public Class IfcExportTests
     Private ReadOnly host As New Host

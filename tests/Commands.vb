@@ -9,7 +9,7 @@ Public Module Commands
     Private ReadOnly Source As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "001_APIAlignmentSample", "src"))
 
     ''' <summary>The command names in the parts' files, in file order.</summary>
-    Public Function InParts(ParamArray parts As Integer()) As List(Of String)
+    Public Function InParts(ParamArray parts As String()) As List(Of String)
         Dim names As New List(Of String)
         For Each part In parts
             Dim file = Directory.GetFiles(Source).Single(Function(f) String.Equals(Path.GetFileName(f), "clsAutocadCommands." & part & ".vb", StringComparison.OrdinalIgnoreCase))
