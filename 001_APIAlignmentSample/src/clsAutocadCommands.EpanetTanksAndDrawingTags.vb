@@ -61,58 +61,52 @@ Public Class BELVETECDrawingTags
 
     Public Shared Function getTag(ByVal tagName As String) As Boolean
         Dim adoc = AcadApp.DocumentManager.MdiActiveDocument
-        Dim db As Database = adoc.Database
 
         Using adoc.LockDocument()
-            Using s As New IO.MemoryStream
-                Using sw As New IO.BinaryWriter(s)
-                    Using t As Transaction = adoc.TransactionManager.StartTransaction
-                        Try
-                            Using dict As DBDictionary = t.GetObject(adoc.Database.NamedObjectsDictionaryId, OpenMode.ForRead, False)
-                                ' A missing tag reads as False, so callers cannot tell a tag that
-                                ' was never set from one set to False.
-                                If Not dict.Contains(tagName) Then
+            Using t As Transaction = adoc.TransactionManager.StartTransaction
+                Try
+                    Using dict As DBDictionary = t.GetObject(adoc.Database.NamedObjectsDictionaryId, OpenMode.ForRead, False)
+                        ' A missing tag reads as False, so callers cannot tell a tag that
+                        ' was never set from one set to False.
+                        If Not dict.Contains(tagName) Then
+                            Return False
+                        End If
+
+                        Using xr As Xrecord = t.GetObject(dict.GetAt(tagName), OpenMode.ForRead)
+
+                            Using rs As ResultBuffer = xr.Data 'Gets the data in a result buffer
+                                If rs Is Nothing Then
                                     Return False
                                 End If
 
-                                Using xr As Xrecord = t.GetObject(dict.GetAt(tagName), OpenMode.ForRead)
+                                'purge @ list into new array
+                                Dim tvs() As TypedValue = rs.AsArray
+                                If tvs.Length = 0 Then
+                                    Return False
+                                End If
 
-                                    Using rs As ResultBuffer = xr.Data 'Gets the data in a result buffer
-                                        If rs Is Nothing Then
-                                            Return False
-                                        End If
-
-                                        'purge @ list into new array
-                                        Dim tvs() As TypedValue = rs.AsArray
-                                        If tvs.Length = 0 Then
-                                            Return False
-                                        End If
-
-                                        ' Only the first value counts. setTag always stores
-                                        ' exactly one Boolean per tag.
-                                        Return CBool(tvs(0).Value)
-                                    End Using
-                                End Using
+                                ' Only the first value counts. setTag always stores
+                                ' exactly one Boolean per tag.
+                                Return CBool(tvs(0).Value)
                             End Using
-
-                        Catch ex As Exception
-                            ' Any failure while reading also yields False instead of raising.
-                            Return False
-                        End Try
+                        End Using
                     End Using
-                End Using
+
+                Catch ex As Exception
+                    ' Any failure while reading also yields False instead of raising.
+                    Return False
+                End Try
             End Using
         End Using
     End Function
 
     Public Shared Sub setTag(ByVal tagName As String, ByVal tagStatus As Boolean)
         Dim adoc = AcadApp.DocumentManager.MdiActiveDocument
-        Dim db As Database = adoc.Database
 
         Using adoc.LockDocument()
             Using args As New ResultBuffer
-                ' Group code 290 is the DXF Boolean type, which is what getTag's CBool reads back.
-                args.Add(New TypedValue(290, tagStatus))
+                ' The flag is stored as a DXF Boolean, which is what getTag's CBool reads back.
+                args.Add(New TypedValue(DxfCode.Bool, tagStatus))
 
                 Using t As Transaction = adoc.TransactionManager.StartTransaction
                     Try
