@@ -41,13 +41,13 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignmentInsert(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             ' This clause must stay above the general Exception clause. VB tests catch clauses in
             ' order, so a general clause placed first would take this exception as well. Only this
             ' exception type is shown to the user, as an initialisation error; every other
             ' exception is only logged.
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -73,9 +73,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7SweptPath(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -105,9 +105,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignmentEditP(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -132,9 +132,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignFrom3DPoly(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -156,9 +156,9 @@ Partial Public Class clsAutocadCommands
             Call setPipeReference()
             ' do the command
             roads.arduv73dpolyToCoords()
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -181,9 +181,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduv72dpolyToCoords()
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -208,9 +208,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.testTableP()
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -233,9 +233,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7CodePlotting(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -261,9 +261,9 @@ Partial Public Class clsAutocadCommands
             Call setPipeReference()
             ' do the command
             roads.arduv7GradingCreate(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -286,9 +286,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduv7GradingEdit(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -311,9 +311,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduv7GradingDelete(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -338,9 +338,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignmentCalcsP(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -363,9 +363,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignmentCreateAll(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -389,9 +389,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduv7listEntityNames()
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -414,9 +414,9 @@ Partial Public Class clsAutocadCommands
             roads.trythis()
 
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -441,9 +441,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduV7AlignmentDeleteP(Nothing, "")
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -494,9 +494,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.arduv7EditMshStandardP(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -519,9 +519,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.ARDUV7EDITDRAINSPITSTXTp(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -544,9 +544,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.ARDUV7EDITDRAINSPIPESTXTp(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -571,9 +571,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             drains.arduv7EditHouseConInitialLevel()
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)
@@ -598,9 +598,9 @@ Partial Public Class clsAutocadCommands
             ' do the command
             roads.listTri(Nothing)
 
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
-            debugPrintException(ex1)
+            debugPrintException(ex)
         Catch ex As Exception
             '20130508()
             debugPrintException(ex)

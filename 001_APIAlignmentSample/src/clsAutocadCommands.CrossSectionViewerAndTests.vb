@@ -35,9 +35,9 @@ Partial Public Class clsAutocadCommands
             ' as one from the road routine.
             setPipeReference()
             Module1.roads.arduV7nominateSideRoad(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ' Any other exception is only logged and never rethrown, so the command ends normally
             ' for the host.
@@ -54,9 +54,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7curbProperties(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -228,9 +228,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7XsectView(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -254,9 +254,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7XsectViewSubgrade(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -274,9 +274,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7XsectViewArrangeWindows(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -294,9 +294,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7XsectViewCloseWindows(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -475,9 +475,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduV7xsectViewSettings(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -495,9 +495,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduv7XsectViewDefaultObjects(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try
@@ -515,9 +515,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             Module1.roads.arduv7TestSubgradeTriangles(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            modStandardRoutines.debugPrintException(ex1)
+            modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             modStandardRoutines.debugPrintException(ex)
         End Try

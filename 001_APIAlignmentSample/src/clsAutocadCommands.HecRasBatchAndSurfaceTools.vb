@@ -20,9 +20,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBHECRASExport(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -37,9 +37,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBHECRASImport(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -54,9 +54,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBBatchEditor(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -70,9 +70,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBBatchRun(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -93,9 +93,9 @@ Partial Public Class clsAutocadCommands
             ' roads method and differ only in this flag and in their start-up checks.
             roads.arduv7AJEBMVCADOutput(False, Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -111,9 +111,9 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             roads.arduv7AJEBMVCADOutput(True, Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -129,9 +129,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7AJEBCombinedSurfacesSettings(Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -191,9 +191,9 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             roads.arduv7AJEBBoundaryOutput(Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -208,9 +208,9 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             roads.arduv7AJEBConvertC3DSurface(Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -224,9 +224,9 @@ Partial Public Class clsAutocadCommands
             setRoadReference()
             roads.arduv7AJEBSimplifySurface(Nothing)
 
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -242,9 +242,9 @@ Partial Public Class clsAutocadCommands
             ' Unlike the output commands above, this command and the ones after it do not call
             ' clsACW.ontop when they finish.
             roads.updateCSDLabels()
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -256,9 +256,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBPlotSettings(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -271,9 +271,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.AJEBSetupProjectC3DStyles(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -286,9 +286,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.AJEBPolyPointsVerticalReference(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -301,9 +301,9 @@ Partial Public Class clsAutocadCommands
         Try
             setRoadReference()
             roads.arduv7AJEBGlobalStringEdit(Nothing)
-        Catch ex0 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex0)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try

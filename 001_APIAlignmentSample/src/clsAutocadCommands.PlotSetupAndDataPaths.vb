@@ -34,9 +34,9 @@ Partial Public Class clsAutocadCommands
             ' it is caught and reported the same way as a failure in the command itself.
             setPipeReference()
             roads.arduv7ChangeAlignmentName(Nothing, "", "")
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -155,9 +155,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7acLayerList(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -176,9 +176,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7SelectSymbolsforXsectPlotting(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -192,9 +192,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7ExtendProfilePlot(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -212,9 +212,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7EditDefaultsGlobalNEW(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -228,9 +228,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7EditDefaultsGlobal(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -244,9 +244,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7AddStringToRoad(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -260,9 +260,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7aPBLevels(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -276,9 +276,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7CloseMesh(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -297,9 +297,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7ChangeDataPath(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -318,9 +318,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7ChangeCommonPath(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -335,9 +335,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7ChangeAlignmentDescription(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -351,9 +351,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7SetUpXsects(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -367,9 +367,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7SetUpProfiles(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -385,9 +385,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7SetUpDefaults(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -404,9 +404,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7CopyLabelStyles(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -420,9 +420,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7SetPlotItemsGlobal(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try
@@ -436,9 +436,9 @@ Partial Public Class clsAutocadCommands
         Try
             setPipeReference()
             roads.arduv7RandomRoadPlot(Nothing)
-        Catch ex1 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", vbOKOnly, "Civil Site Design")
-            ardLibraries.modStandardRoutines.debugPrintException(ex1)
+            ardLibraries.modStandardRoutines.debugPrintException(ex)
         Catch ex As Exception
             ardLibraries.modStandardRoutines.debugPrintException(ex)
         End Try

@@ -33,12 +33,12 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7PBJoinOneRoad()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             ' Only ArgumentOutOfRangeException shows a message box, with OK as the only button.
             ' This handler must stay above the general Exception handler, which would otherwise
             ' catch it first.
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             ' Any other exception is only logged, and the user sees no message.
             debugPrintException(ex)
@@ -66,9 +66,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7SetFlagToSaveVolumes()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -107,9 +107,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7SetFlagsforNotify()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -135,9 +135,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7ComputeVolumes()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -164,9 +164,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7dataCheckerv7()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -195,9 +195,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7CreateProfile()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -224,9 +224,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7writeXML()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -252,9 +252,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.recoverRoads()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -278,9 +278,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
 
             roads.arduv7AdSettings()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -308,9 +308,9 @@ Partial Public Class clsAutocadCommands
             'run command code
 
             roads.ListKerbFile()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -336,9 +336,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7ModelUtilities()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -369,9 +369,9 @@ Partial Public Class clsAutocadCommands
             ' handlers below.
             Application.ShowModalDialog(frm)
             frm.Dispose()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -396,9 +396,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7MegaTin()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -423,9 +423,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7CheckCutFill()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -450,9 +450,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7EditCutFill()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -478,9 +478,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7ComplexBatter()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -507,9 +507,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7ChangeRoad()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -534,9 +534,9 @@ Partial Public Class clsAutocadCommands
 
 
             roads.arduv7CleanUpDrafting()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -562,9 +562,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7SubgradeModel()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -590,9 +590,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7audit()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
@@ -618,9 +618,9 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             'run command code
             roads.arduv7DeleteCurrentRoad()
-        Catch ex46 As ArgumentOutOfRangeException
+        Catch ex As ArgumentOutOfRangeException
             MsgBox("Initialisation Error", , "Civil Site Design")
-            debugPrintException(ex46)
+            debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
         End Try
