@@ -1,7 +1,6 @@
 Imports ardLibraries
 Imports ardDrainage
 Imports System.Windows.Forms
-Imports Alignment = APIAlignmentSample.Alignment
 Imports Teigha.Runtime
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry

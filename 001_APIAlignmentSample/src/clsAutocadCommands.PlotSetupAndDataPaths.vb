@@ -14,7 +14,6 @@ Imports devDept.CoordinateSystems
 Imports ardLibraries.clsIO
 Imports ardLibraries.clsSharedUtilities
 Imports ardLibraries.clsMessageOptions
-Imports alignmentSampleForm.Module1
 
 Partial Public Class clsAutocadCommands
 
