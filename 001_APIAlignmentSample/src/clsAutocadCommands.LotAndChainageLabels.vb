@@ -98,7 +98,7 @@ Partial Public Class clsAutocadCommands
             ' This catch must stay ahead of the general Exception catch; if it were placed after
             ' it, it could never be reached. Only this exception type shows a message to the user,
             ' while all others are only passed to debugPrintException.
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -137,7 +137,7 @@ Partial Public Class clsAutocadCommands
 
             roads.arduv7NamedChainageLists(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -157,7 +157,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7OneRoadLabelling(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -179,7 +179,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7ProfileLayouts(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -200,7 +200,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7testCranking(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -217,7 +217,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7RandomVCPlot(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -237,7 +237,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7LotChainage(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -254,7 +254,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7LotLabels(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -271,7 +271,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7LotLevelOnLines(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -290,7 +290,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7EditLabelText(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -308,7 +308,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7ResetLabel(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -328,7 +328,7 @@ Partial Public Class clsAutocadCommands
             drains.copyDrData()
             roads.arduv7EditLabels(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -346,7 +346,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7CompareLABELS(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -363,7 +363,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7EditLabelStyle(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -380,7 +380,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7MoveObjectProfile(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -397,7 +397,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7EditLabelTextEtc(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -414,7 +414,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7PrintLabelSettings(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -435,7 +435,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7MakeStatic(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -456,7 +456,7 @@ Partial Public Class clsAutocadCommands
             drains.copyDrData()
             roads.arduv7LabelsDeletionsManager(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
@@ -473,7 +473,7 @@ Partial Public Class clsAutocadCommands
             setPipeReference()
             roads.arduv7DeleteLabel(Nothing)
         Catch ex As ArgumentOutOfRangeException
-            MsgBox("Initialisation Error", 0, "Civil Site Design")
+            MsgBox("Initialisation Error", MsgBoxStyle.OkOnly, "Civil Site Design")
             debugPrintException(ex)
         Catch ex As Exception
             debugPrintException(ex)
