@@ -12,7 +12,7 @@ Public Module Commands
     Public Function InParts(ParamArray parts As String()) As List(Of String)
         Dim names As New List(Of String)
         For Each part In parts
-            Dim file = Directory.GetFiles(Source).Single(Function(f) String.Equals(Path.GetFileName(f), "clsAutocadCommands." & part & ".vb", StringComparison.OrdinalIgnoreCase))
+            Dim file = Path.Combine(Source, "clsAutocadCommands." & part & ".vb")
             names.AddRange(Regex.Matches(IO.File.ReadAllText(file), "CommandMethod(?:Attribute)?\(""([^""]+)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value))
         Next
         Return names
